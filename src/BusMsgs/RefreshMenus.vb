@@ -1,0 +1,13 @@
+Imports GalmelioMais.Core.Bus
+
+
+Namespace BusMsgs
+Public Class RefreshMenus
+	Inherits MessageBase
+
+	Public Sub New(source As String)
+		MyBase.New(source)
+	End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,5 @@
+Public Class ContentTypes
+
+	Public Const ApplicationJson As String = "application/json"
+
+End Class

@@ -1,0 +1,23 @@
+Imports GalmelioMais.Core.Web
+Imports GalmelioMais.Core.Web.Extensions.UI
+
+Public Class JHistorico
+    Inherits FormBase
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' Each string becomes one grid row; earlier rows are cleared first.
+    ''' </summary>
+    Public Sub Populate(lHist As List(Of String))
+        DG.Clear()
+
+        For Each i In lHist
+            Me.DG.Rows.Add(i)
+        Next
+        txtMotivo.Visible = False
+    End Sub
+
+End Class

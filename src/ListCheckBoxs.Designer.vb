@@ -1,0 +1,112 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ListCheckBoxs
+    Inherits Gizmox.WebGUI.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.lblLegenda = New Gizmox.WebGUI.Forms.Label()
+        Me.btTooltip = New Gizmox.WebGUI.Forms.Panel()
+        Me.cbxlDados = New Gizmox.WebGUI.Forms.ListView()
+        Me.ColumnHeader1 = New Gizmox.WebGUI.Forms.ColumnHeader()
+        Me.ToolTip1 = New Gizmox.WebGUI.Forms.ToolTip()
+        Me.ExtendedToolTip1 = New Gizmox.WebGUI.Forms.ExtendedToolTip()
+        Me.TableLayoutPanel1 = New Gizmox.WebGUI.Forms.TableLayoutPanel()
+        Me.SuspendLayout()
+        '
+        'lblLegenda
+        '
+        Me.lblLegenda.Anchor = CType((((Gizmox.WebGUI.Forms.AnchorStyles.Top Or Gizmox.WebGUI.Forms.AnchorStyles.Bottom) _
+            Or Gizmox.WebGUI.Forms.AnchorStyles.Left) _
+            Or Gizmox.WebGUI.Forms.AnchorStyles.Right), Gizmox.WebGUI.Forms.AnchorStyles)
+        Me.lblLegenda.BorderColor = New Gizmox.WebGUI.Forms.BorderColor(System.Drawing.Color.Black)
+        Me.lblLegenda.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.Solid
+        Me.lblLegenda.BorderWidth = New Gizmox.WebGUI.Forms.BorderWidth(0, 0, 0, 1)
+        Me.lblLegenda.Cursor = Gizmox.WebGUI.Forms.Cursors.Arrow
+        Me.lblLegenda.Font = New System.Drawing.Font("Trebuchet MS", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLegenda.Location = New System.Drawing.Point(20, 0)
+        Me.lblLegenda.Name = "lblLegenda"
+        Me.lblLegenda.Size = New System.Drawing.Size(916, 25)
+        Me.lblLegenda.TabIndex = 4
+        Me.lblLegenda.Text = " "
+        Me.lblLegenda.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'btTooltip
+        '
+        Me.btTooltip.Location = New System.Drawing.Point(0, 0)
+        Me.btTooltip.Name = "btTooltip"
+        Me.btTooltip.Size = New System.Drawing.Size(15, 15)
+        Me.btTooltip.TabIndex = 7
+
+        '
+        'cbxlDados
+        '
+        Me.cbxlDados.CheckBoxes = True
+        Me.cbxlDados.Columns.AddRange(New Gizmox.WebGUI.Forms.ColumnHeader() {Me.ColumnHeader1})
+        Me.cbxlDados.DataMember = Nothing
+        Me.cbxlDados.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
+        Me.cbxlDados.HeaderStyle = Gizmox.WebGUI.Forms.ColumnHeaderStyle.None
+        Me.cbxlDados.Location = New System.Drawing.Point(20, 30)
+        Me.cbxlDados.Name = "cbxlDados"
+        Me.cbxlDados.RightToLeft = Gizmox.WebGUI.Forms.RightToLeft.No
+        Me.cbxlDados.Size = New System.Drawing.Size(916, 125)
+        Me.cbxlDados.TabIndex = 5
+        '
+        'ColumnHeader1
+        '
+        Me.ColumnHeader1.Text = ""
+        Me.ColumnHeader1.Type = Gizmox.WebGUI.Forms.ListViewColumnType.Default
+        Me.ColumnHeader1.Width = 590
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((((Gizmox.WebGUI.Forms.AnchorStyles.Top Or Gizmox.WebGUI.Forms.AnchorStyles.Bottom) _
+            Or Gizmox.WebGUI.Forms.AnchorStyles.Left) _
+            Or Gizmox.WebGUI.Forms.AnchorStyles.Right), Gizmox.WebGUI.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(101, Byte), Integer), CType(CType(147, Byte), Integer), CType(CType(207, Byte), Integer))
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New Gizmox.WebGUI.Forms.ColumnStyle(Gizmox.WebGUI.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New Gizmox.WebGUI.Forms.ColumnStyle(Gizmox.WebGUI.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.lblLegenda, 1, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.cbxlDados, 1, 2)
+        Me.TableLayoutPanel1.Controls.Add(Me.btTooltip, 0, 0)
+
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(5, 5)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 3
+        Me.TableLayoutPanel1.RowStyles.Add(New Gizmox.WebGUI.Forms.RowStyle(Gizmox.WebGUI.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel1.RowStyles.Add(New Gizmox.WebGUI.Forms.RowStyle(Gizmox.WebGUI.Forms.SizeType.Absolute, 5.0!))
+        Me.TableLayoutPanel1.RowStyles.Add(New Gizmox.WebGUI.Forms.RowStyle(Gizmox.WebGUI.Forms.SizeType.Absolute, 125.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(936, 155)
+        Me.TableLayoutPanel1.TabIndex = 7
+
+        '
+        'ListCheckBoxs
+        '
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.Size = New System.Drawing.Size(947, 165)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents lblLegenda As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents cbxlDados As Gizmox.WebGUI.Forms.ListView
+    Friend WithEvents ColumnHeader1 As Gizmox.WebGUI.Forms.ColumnHeader
+    Friend WithEvents ToolTip1 As Gizmox.WebGUI.Forms.ToolTip
+    Friend WithEvents btTooltip As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents ExtendedToolTip1 As Gizmox.WebGUI.Forms.ExtendedToolTip
+    Friend WithEvents TableLayoutPanel1 As Gizmox.WebGUI.Forms.TableLayoutPanel
+End Class

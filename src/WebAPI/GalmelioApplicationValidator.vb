@@ -1,0 +1,16 @@
+Imports Nancy
+
+
+Namespace WebAPI
+	Public Class GalmelioApplicationValidator
+
+		Private Const headerKey As String = "RequestAppKey"
+
+		Public Shared Function Valid(header As RequestHeaders) As Boolean
+			If Not header.Keys.Contains(headerKey) Then Return False
+			Dim key = header(headerKey)
+			If Not key.Any Then Return False
+			Return i9.endpoint.api.LigacoesAutoService.ValidaKeyToMyApp(GalmelioMais.Core.Shared.AppItem.APPPAA, key.FirstOrDefault)
+		End Function
+	End Class
+End Namespace
