@@ -1,5 +1,5 @@
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Shared
+Imports InovarMais.Core
+Imports InovarMais.Core.Shared
 Imports PAAServices.Escolas
 Imports PAAServices.DadosEscola
 

@@ -1,4 +1,4 @@
-Imports GalmelioMais.Core.Extensions
+Imports InovarMais.Core.Extensions
 
 ''' <summary>
 ''' The menu tree for the current session user is built once, in the constructor.

@@ -1,9 +1,9 @@
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core.Web
 Imports PAAServices
-Imports GalmelioMais.Core
+Imports InovarMais.Core
 
 Public Class DataCtrl
-    Inherits GalmelioMais.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
 
     Public Event RemoveData(ByVal data As String)
 

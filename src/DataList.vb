@@ -1,12 +1,12 @@
 Imports Gizmox.WebGUI.Forms
 Imports System.Drawing
 Imports PAAServices
-Imports MilaLia.Core
-Imports MilaLia.Core.Extensions
+Imports InovarMais.Core
+Imports InovarMais.Core.Extensions
 
 
 Public Class DataList
-    Inherits MilaLia.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
     Implements EuSouUmaPergunta
     Public Event EscolheuOpcao(ByVal lDatas As List(Of String))
     Public Event SelecionouCoisa(ByVal l As List(Of Questionarios.PerguntaComRespostas.Resposta))

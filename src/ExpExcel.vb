@@ -5,7 +5,7 @@ Imports System
 Imports System.Collections.Generic
 Imports PAAServices.Questionarios
 Imports PAAServices.Atividades
-Imports MilaLia.Core.Extensions.Collections
+Imports InovarMais.Core.Extensions.Collections
 
 ''' <summary>
 ''' Builds the export workbook with one sheet of activities and two sheets of questionnaire

@@ -1,9 +1,9 @@
 Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core.Web
 Imports PAAServices.Questionarios
 Imports Gizmox.WebGUI.Common.Resources
-Imports GalmelioDiretorApi
+Imports InovarDiretorApi
 
 Public Class FlowCheckBox
     Inherits UserControlBase

@@ -1,7 +1,7 @@
 Imports System.Text
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Auth
-Imports GalmelioMais.Core.Shared
+Imports InovarMais.Core
+Imports InovarMais.Core.Auth
+Imports InovarMais.Core.Shared
 Imports RestSharp
 Imports ServiceStack.Text
 

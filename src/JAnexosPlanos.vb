@@ -1,8 +1,8 @@
 Imports Gizmox.WebGUI.Common.Resources
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Shared
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Web.MaisUser
+Imports InovarMais.Core.Shared
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.MaisUser
 Imports CalneVex.UiExtensions
 Imports System.IO
 Imports System.ComponentModel

@@ -1,9 +1,9 @@
 Option Explicit On
 Option Strict On
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Extensions
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Extensions
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web.Extensions
+Imports InovarMais.Core.Web.Extensions
 Imports PAAServices.Momentos
 
 Public Class JConfigPeriodos

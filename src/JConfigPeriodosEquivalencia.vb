@@ -1,6 +1,6 @@
 Imports PAAServices
-Imports MilaLia.Core.Extensions
-Imports MilaLia.Core.Web.Extensions.UI
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web.Extensions.UI
 
 Public Class JConfigPeriodosEquivalencia
 	Private myAnoLetivo As Integer

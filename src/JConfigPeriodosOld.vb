@@ -1,6 +1,6 @@
 Imports PAAServices
 Imports PAAServices.PlanosAnuais
-Imports GalmelioMais.Core.Extensions
+Imports InovarMais.Core.Extensions
 
 Public Class JConfigPeriodosOld
 

@@ -1,5 +1,5 @@
 Imports System.Drawing
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core.Web
 
 
 Partial Public Class JConfirmarAlteracoesMotivo

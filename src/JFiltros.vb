@@ -4,7 +4,7 @@ Imports PAAServices.Questionarios
 ''' Advanced-filter dialog: one filter control per question, plus one fixed filter at the end.
 ''' </summary>
 Public Class JFiltros
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
     Dim vm As MenuEstatisticoVM
     Dim lIgnoreList As New List(Of String)
 

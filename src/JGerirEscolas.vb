@@ -52,7 +52,7 @@ Public Class JGerirEscolas
 
         If lescolas IsNot Nothing Then
 
-            MilaLia.Core.Web.Extensions.UI.DataGrids.Clear(DGVEscolas)
+            InovarMais.Core.Web.Extensions.UI.DataGrids.Clear(DGVEscolas)
 
             For Each esc In lescolas
                 ' Hidden inactive schools stay in lescolas, so Guardar still saves them.
@@ -157,7 +157,7 @@ Public Class JGerirEscolas
         lescolas.Add(nova)
 
         ' The new row goes to the top of the grid. Its place in lescolas stays at the end.
-        MilaLia.Core.Web.Extensions.UI.DataGrids.MoveRow(DGVEscolas, UiExtensions.LastRow(DGVEscolas).Index, 0)
+        InovarMais.Core.Web.Extensions.UI.DataGrids.MoveRow(DGVEscolas, UiExtensions.LastRow(DGVEscolas).Index, 0)
 
 
     End Sub

@@ -1,5 +1,5 @@
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions.UI
 
 Public Class JHistorico
     Inherits FormBase

@@ -1,7 +1,7 @@
 Imports PAAServices.Utilizadores
 
 Public Class JImportarDocente
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Public Event ImportouDocentes()
     Private Const SHEET_NAME As String = "Professores"

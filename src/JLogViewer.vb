@@ -1,6 +1,6 @@
 Imports Gizmox.WebGUI.Forms
-Imports MilaLia.Core.Extensions
-Imports MilaLia.Core.Web.Extensions.UI
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web.Extensions.UI
 
 ''' <summary>
 ''' Lists log entries for one menu; each checkbox filters by one action type.

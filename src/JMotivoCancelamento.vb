@@ -1,4 +1,4 @@
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 Imports PAAServices.Atividades
 Imports PAAServices.Questionarios
 

@@ -1,6 +1,6 @@
 Imports Gizmox.WebGUI.Forms
-Imports MilaLia.Core.Extensions
-Imports MilaLia.Core.Web
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web
 Imports PAAServices
 Imports PAAServices.Atividades
 

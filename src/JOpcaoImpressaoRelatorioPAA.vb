@@ -1,5 +1,5 @@
 Public Class JOpcaoImpressaoRelatorioPAA
-  Inherits GalmelioMais.Core.Web.FormBase
+  Inherits InovarMais.Core.Web.FormBase
 
   Public Event Imprime(op As TipoDadosRelatorioPAA, tipoDoc As ImpressoesHelper.TipoDoc, _
                        comTextos As Boolean, organizacao As OrganizacaoRelatorioPAA, p As Periodo)

@@ -1,5 +1,5 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core.Web
 Imports PAAServices.Atividades
 Imports PAAServices.Utilizadores
 

@@ -1,8 +1,8 @@
 Imports System.Drawing
 Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core
+Imports InovarMais.Core.Web
 Imports PAAServices.PlanosAnuais
 
 Public Class JRecuperaPlurianuais

@@ -1,9 +1,9 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Shared
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Shared
 Imports PAAServices
 Imports PAAServices.Impressao
-Imports GalmelioMais.Core.Extensions
+Imports InovarMais.Core.Extensions
 Imports PAAServices.PlanosAnuais
 Imports PAAServices.Ficheiros
 Public Class JRedacaoAvaliacaoPAA

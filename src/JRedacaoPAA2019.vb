@@ -6,7 +6,7 @@ Imports PAAServices.Impressao
 Imports PAAServices.Ficheiros
 Imports Gizmox.WebGUI.Common.Resources
 Imports System.Linq
-Imports GalmelioMais.Core
+Imports InovarMais.Core
 Imports System.Web
 Public Class JRedacaoPAA2019
     Private changesToSave As Boolean

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JReplicarAlteracao
-    Inherits Milalia.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
 
     'O formulário substitui o método Dispose para limpar a lista de componentes.

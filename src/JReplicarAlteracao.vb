@@ -1,8 +1,8 @@
 Imports Gizmox.WebGUI.Forms
-Imports Milalia.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 Imports PAAServices
 Public Class JReplicarAlteracao
-    Inherits Milalia.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
     Public naoAbre As Boolean
     Dim rVM As ReplicarVM
     Public Sub Populate(id As String)

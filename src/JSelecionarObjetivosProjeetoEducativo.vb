@@ -1,9 +1,9 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Extensions
+Imports InovarMais.Core.Extensions
 Imports PAAServices.PlanosAnuais
 
 Public Class JSelecionarObjetivosProjeetoEducativo
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
     Public Event EnviaObjetivos(ByVal l As List(Of ObjetivoPlanoAnual))
     Dim objectivos As List(Of ObjetivoPlanoAnual)
     Dim listaItems As New List(Of ListViewItem)
@@ -60,9 +60,9 @@ Public Class JSelecionarObjetivosProjeetoEducativo
         AddHandler lvItem.DragDrop, AddressOf lvConfig_DragDrop
 
         listaItems.Add(lvItem)
-        GalmelioMais.Core.Web.Style.Styler.ForceApply(bt)
-        GalmelioMais.Core.Web.Style.Styler.ForceApply(txtSigla)
-        GalmelioMais.Core.Web.Style.Styler.ForceApply(txtDesc)
+        InovarMais.Core.Web.Style.Styler.ForceApply(bt)
+        InovarMais.Core.Web.Style.Styler.ForceApply(txtSigla)
+        InovarMais.Core.Web.Style.Styler.ForceApply(txtDesc)
     End Sub
 
     Private Sub txtSiglaChanged(sender As Object, e As EventArgs)
@@ -103,7 +103,7 @@ Public Class JSelecionarObjetivosProjeetoEducativo
             Dim iDest As Integer = tTarget.Index
             Dim iOri As Integer = sSource.Index
             ' Only the rows move; the list keeps its order, and Ordem is later read from the rows.
-            GalmelioMais.Core.Web.Extensions.UI.ListViews.MoveItem(LV, iOri, iDest)
+            InovarMais.Core.Web.Extensions.UI.ListViews.MoveItem(LV, iOri, iDest)
             LV.Update()
         End If
 

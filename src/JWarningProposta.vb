@@ -1,6 +1,6 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web.Extensions.UI
 
 Public Class JWarningProposta
 
@@ -82,7 +82,7 @@ Public Class JWarningProposta
     Private Sub Filtra()
 
         ' Each filter starts again from the full list, so clearing a box brings rows back.
-        Dim lAtividadeFiltra = GalmelioMais.Core.Extensions.Objects.DeepClone(lAtividades)
+        Dim lAtividadeFiltra = InovarMais.Core.Extensions.Objects.DeepClone(lAtividades)
 
         If txtTurmas.Text <> "" Then
             ' The text is matched case-sensitively against the same "Ano Nome" labels the grid

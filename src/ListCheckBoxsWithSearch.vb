@@ -5,12 +5,12 @@ Imports System.Drawing
 Imports PAAServices.Alunos
 Imports System.Linq
 Imports PAAServices.Imports.Alunos
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Extensions
+Imports InovarMais.Core
+Imports InovarMais.Core.Extensions
 Imports Gizmox.WebGUI.Forms
 
 Public Class ListCheckBoxsWithSearch
-    Inherits GalmelioMais.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
 
     Implements EuSouUmaPergunta
 
@@ -91,7 +91,7 @@ Public Class ListCheckBoxsWithSearch
             ' Checked options are lifted to the top as they are added, so they appear in reverse
             ' option order.
             If checked Then
-                GalmelioMais.Core.Web.Extensions.UI.ListViews.MoveItem(cbxlDados, lvi.Index, 0)
+                InovarMais.Core.Web.Extensions.UI.ListViews.MoveItem(cbxlDados, lvi.Index, 0)
             End If
         Next
         ' Nothing and "" both leave the list enabled, which matches SouSoDeLeitura.
@@ -188,7 +188,7 @@ Public Class ListCheckBoxsWithSearch
 
         For Each item As Gizmox.WebGUI.Forms.ListViewItem In (From x As OrdableListViewItem In listOrderable
                                                               Select x.lItem)
-            GalmelioMais.Core.Web.Extensions.UI.ListViews.MoveItem(cbxlDados, item.Index, 0)
+            InovarMais.Core.Web.Extensions.UI.ListViews.MoveItem(cbxlDados, item.Index, 0)
         Next
 
     End Sub
@@ -206,7 +206,7 @@ Public Class ListCheckBoxsWithSearch
         ' Indices are moved in ascending order so that the ones still waiting stay valid. Moving
         ' index i to 0 only shifts the items above i.
         For Each i As Integer In (From x As Integer In lIndeces Order By x)
-            GalmelioMais.Core.Web.Extensions.UI.ListViews.MoveItem(cbxlDados, i, 0)
+            InovarMais.Core.Web.Extensions.UI.ListViews.MoveItem(cbxlDados, i, 0)
         Next
 
     End Sub

@@ -1,9 +1,9 @@
 Imports Gizmox.WebGUI.Forms
 Imports System.Drawing
 
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Extensions.Collections
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Extensions.Collections
+Imports InovarMais.Core.Web.Extensions.UI
 
 Imports PAAServices
 Imports PAAServices.Objetivos

@@ -1,4 +1,4 @@
-Imports GalmelioMais.Core.Web.Extensions
+Imports InovarMais.Core.Web.Extensions
 Imports Gizmox.WebGUI.Forms
 Imports System.Drawing
 

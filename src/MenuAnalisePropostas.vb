@@ -8,7 +8,7 @@ Public Class MenuAnalisePropostas
     Public Sub Populate() Implements ImMenu.Populate
         Flow.Controls.Clear()
         ' Children are disposed as well as removed, since each populate builds new ones.
-        GalmelioMais.Core.Web.Extensions.UI.General.DisposeChildren(Flow)
+        InovarMais.Core.Web.Extensions.UI.General.DisposeChildren(Flow)
         ' Zero means no school year is selected, so the screen is disabled.
         If UserSession.Get().AnoLetivo = 0 Then
             MyMsg.W("Não tem um ano letivo selecionado.")

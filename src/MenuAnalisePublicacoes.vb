@@ -1,6 +1,6 @@
 Imports PAAServices
 Imports PAAServices.PlanosAnuais
-Imports GalmelioMais.Core
+Imports InovarMais.Core
 Imports Gizmox.WebGUI.Forms
 
 Public Class MenuAnalisePublicacoes
@@ -26,7 +26,7 @@ Public Class MenuAnalisePublicacoes
 
     Private Sub PreencheDocumentos()
 
-        GalmelioMais.Core.Web.Extensions.UI.DataGrids.Clear(DG)
+        InovarMais.Core.Web.Extensions.UI.DataGrids.Clear(DG)
 
         For Each d As AnexoPlano In PlanoAnualService.GetAnexosPlano(UserSession.Get().currentPlano.Id)
 
@@ -55,9 +55,9 @@ Public Class MenuAnalisePublicacoes
     End Sub
 
     Private Sub DG_CellDoubleClick(ByVal sender As Object, ByVal e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DG.CellDoubleClick
-        If Not GalmelioMais.Core.Web.Extensions.UI.DataGrids.SkipCellClick(DG, e) Then
+        If Not InovarMais.Core.Web.Extensions.UI.DataGrids.SkipCellClick(DG, e) Then
             Dim vm As AnexoPlano = DG.CurrentRow.Tag
-            SendFile(vm.rFicheiro.Conteudo, vm.rFicheiro.Nome, GalmelioMais.Core.Shared.DownloadContentType.Default)
+            SendFile(vm.rFicheiro.Conteudo, vm.rFicheiro.Nome, InovarMais.Core.Shared.DownloadContentType.Default)
         End If
 
     End Sub

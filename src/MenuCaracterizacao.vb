@@ -1,9 +1,9 @@
-Imports GalmelioDiretorApi
+Imports InovarDiretorApi
 Imports CalneVex.BusMsgs
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core.Web
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Bus
-Imports GalmelioMais.Core.Extensions.Collections
+Imports InovarMais.Core.Bus
+Imports InovarMais.Core.Extensions.Collections
 Imports PAAServices.Atividades
 Imports PAAServices.Questionarios
 
@@ -233,13 +233,13 @@ Public Class MenuCaracterizacao
     ''' <summary>
     ''' The bus handler's identity is the session ID, which ties it to this session.
     ''' </summary>
-    Public ReadOnly Property Identity As String Implements GalmelioMais.Core.Bus.IHandle(Of BusMsgs.EstatisticaDataChanged).Identity
+    Public ReadOnly Property Identity As String Implements InovarMais.Core.Bus.IHandle(Of BusMsgs.EstatisticaDataChanged).Identity
         Get
             Return Me.SessionId
         End Get
     End Property
 
-    Public Sub React(ByVal message As BusMsgs.EstatisticaDataChanged) Implements GalmelioMais.Core.Bus.IHandle(Of BusMsgs.EstatisticaDataChanged).React
+    Public Sub React(ByVal message As BusMsgs.EstatisticaDataChanged) Implements InovarMais.Core.Bus.IHandle(Of BusMsgs.EstatisticaDataChanged).React
         Me.Populate()
     End Sub
 

@@ -1,10 +1,10 @@
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Bus
-Imports GalmelioMais.Core.Extensions.Collections
-Imports GalmelioMais.Core.Shared
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Web.Extensions.UI.DataGrids
-Imports GalmelioMais.Core.Web.Style
+Imports InovarMais.Core
+Imports InovarMais.Core.Bus
+Imports InovarMais.Core.Extensions.Collections
+Imports InovarMais.Core.Shared
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions.UI.DataGrids
+Imports InovarMais.Core.Web.Style
 Imports CalneVex.BusMsgs
 
 Public Class MenuEstatisticoProponente

@@ -1,7 +1,7 @@
 Imports Gizmox.WebGUI.Forms
 
 Public Class MenuGraficosOnPopUp
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     ''' <summary>
     ''' Charts alone, filling the window, without analysis panel or filters.

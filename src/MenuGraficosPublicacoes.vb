@@ -1,7 +1,7 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 Imports PAAServices.GraficosPublicacoes
-Imports GalmelioMais.Core.Bus
+Imports InovarMais.Core.Bus
 Imports CalneVex.BusMsgs
 
 Public Class MenuGraficosPublicacoes

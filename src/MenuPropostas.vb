@@ -1,8 +1,8 @@
 Imports System.Drawing
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Extensions.Collections
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Extensions.Collections
+Imports InovarMais.Core.Web.Extensions.UI
 Imports CalneVex.BusMsgs
 Imports PAAServices
 Imports PAAServices.Atividades

@@ -1,5 +1,5 @@
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web
 Imports Gizmox.WebGUI.Forms
 Imports PAAServices
 Imports PAAServices.Questionarios

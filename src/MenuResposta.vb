@@ -1,7 +1,7 @@
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Extensions
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Extensions
 Imports PAAServices.Questionarios
-Imports GalmelioMais.Core.Extensions.Collections
+Imports InovarMais.Core.Extensions.Collections
 Imports PAAServices.Atividades
 Imports Relatorios.BO
 Imports Gizmox.WebGUI.Forms

@@ -1,10 +1,10 @@
 Imports System.Web.Security
 Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Extensions.Collections
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Extensions.Collections
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions.UI
 Imports PAAServices.Professores
 Imports PAAServices.Utilizadores
 
@@ -34,7 +34,7 @@ Public Class MenuUtilizadores
         UserNameCache.ClearHashUtilizadores()
         ' Clearing the name cache forces full names to be read again after users change.
         lUsers.Clear()
-        lUsers = GalmelioMembership.GetAllUsers()
+        lUsers = InovarMembership.GetAllUsers()
     End Sub
 
     Private Sub LoadUserCollectionToGrid()
@@ -143,7 +143,7 @@ Public Class MenuUtilizadores
         Me.Cursor = Cursors.WaitCursor
         ' Removes the grid's current row, which is taken to be the row just clicked.
         UserNameCache.RemoveItem(cUtilizador.ProviderUserKey)
-        GalmelioMembership.DeleteUser(cUtilizador.ProviderUserKey)
+        InovarMembership.DeleteUser(cUtilizador.ProviderUserKey)
         DG.Rows.Remove(DG.CurrentRow)
         DG.Update()
         Me.Cursor = Cursors.Default

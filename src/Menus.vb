@@ -1,7 +1,7 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Bus
+Imports InovarMais.Core.Bus
 Imports i9.SingleSession.UI
-Imports GalmelioMais.Core.Shared
+Imports InovarMais.Core.Shared
 Imports CalneVex.BusMsgs
 Imports System.Drawing
 Imports System.Web

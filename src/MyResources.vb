@@ -1,5 +1,5 @@
 Imports Gizmox.WebGUI.Common.Resources
-Imports GalmelioMais.Core.Extensions
+Imports InovarMais.Core.Extensions
 Imports System.IO
 
 Friend Class MyResources

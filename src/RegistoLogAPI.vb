@@ -1,4 +1,4 @@
-Imports GalmelioDal.Utils
+Imports InovarDal.Utils
 
 
 Public Class RegistoLogAPI

@@ -1,7 +1,7 @@
 Imports System.Web
 Imports Nancy
 Imports Nancy.Responses.Negotiation
-Imports GalmelioMais.Core.Shared
+Imports InovarMais.Core.Shared
 
 
 Public Class Version

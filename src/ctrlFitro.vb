@@ -12,8 +12,8 @@ Public Class ctrlFitro
         lblTitulo.Text = p.Texto
 
         For Each r As DataRow In vm.GetDataSource(p.ID, p.Texto).Rows
-            Dim key As String = GalmelioMais.Core.Extensions.Data.DataRows.Try(Of String)(r, "Key", "")
-            Dim value As String = GalmelioMais.Core.Extensions.Data.DataRows.Try(Of String)(r, "Value", "")
+            Dim key As String = InovarMais.Core.Extensions.Data.DataRows.Try(Of String)(r, "Key", "")
+            Dim value As String = InovarMais.Core.Extensions.Data.DataRows.Try(Of String)(r, "Value", "")
 
             ' Values that are empty or start with "<" get no checkbox.
             If value.StartsWith("<") OrElse value = "" Then

@@ -1,5 +1,5 @@
 Public Class ctrlGrafico
-    Inherits GalmelioMais.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
 
     Dim graf As PAAServices.Graficos.Grafico
 

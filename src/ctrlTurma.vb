@@ -1,5 +1,5 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 
 Public Class ctrlTurma
     Public Sub Populate(nomeAno As String, lTurmas As List(Of PAAServices.Questionarios.OpcaoResposta), respostas As List(Of PAAServices.Questionarios.PerguntaComRespostas.Resposta))

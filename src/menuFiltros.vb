@@ -1,5 +1,5 @@
 Public Class menuFiltros
-    Inherits GalmelioMais.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
 
     Dim vm As MenuEstatisticoVM
 

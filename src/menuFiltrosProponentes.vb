@@ -1,5 +1,5 @@
 Public Class menuFiltrosProponentes
-    Inherits GalmelioMais.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
     Private vm As MenuEstatisticoProponenteVM
 
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Runtime.Remoting.Contexts
-Imports GalmelioMais.Core
-Imports GalmelioMais.Reporting.MergeDocument
+Imports InovarMais.Core
+Imports InovarMais.Reporting.MergeDocument
 Imports RestSharp
 Imports Telerik.Reporting
 Imports Telerik.Reporting.Processing

@@ -1,4 +1,4 @@
-Imports GalmelioMais.Core.Bus
+Imports InovarMais.Core.Bus
 
 
 Namespace BusMsgs

@@ -1,4 +1,4 @@
-Imports GalmelioMais.Core.Bus
+Imports InovarMais.Core.Bus
 Imports PAAServices.Graficos
 
 Namespace BusMsgs

@@ -5,7 +5,7 @@ Imports Nancy.Security
 Imports Nancy.TinyIoc
 Imports System.IO
 Imports System.IO.Compression
-Imports GalmelioDiretorApi
+Imports InovarDiretorApi
 
 Namespace WebAPI
 

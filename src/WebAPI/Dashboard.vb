@@ -1,6 +1,6 @@
 #If ExcludeIt <> "1" Then
 Imports Nancy
-Imports MilaLia.Core.Extensions.Collections
+Imports InovarMais.Core.Extensions.Collections
 
 Namespace WebAPI
   Public Class Dashboard

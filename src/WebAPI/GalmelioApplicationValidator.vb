@@ -10,7 +10,7 @@ Namespace WebAPI
 			If Not header.Keys.Contains(headerKey) Then Return False
 			Dim key = header(headerKey)
 			If Not key.Any Then Return False
-			Return i9.endpoint.api.LigacoesAutoService.ValidaKeyToMyApp(GalmelioMais.Core.Shared.AppItem.APPPAA, key.FirstOrDefault)
+			Return i9.endpoint.api.LigacoesAutoService.ValidaKeyToMyApp(InovarMais.Core.Shared.AppItem.APPPAA, key.FirstOrDefault)
 		End Function
 	End Class
 End Namespace

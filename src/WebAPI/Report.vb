@@ -2,7 +2,7 @@ Imports Nancy
 Imports Nancy.ModelBinding
 Imports Nancy.Responses.Negotiation
 Imports System.IO
-Imports GalmelioDiretorApi.ReportsModule.ReportBuilders
+Imports InovarDiretorApi.ReportsModule.ReportBuilders
 
 
 Namespace WebAPI
@@ -34,7 +34,7 @@ Public Class Report : Inherits SecuredModule
 
 	Public Class OpcoesRelatorio
 		Public Property idTurma As Integer
-		Public Property app As GalmelioMais.Core.Shared.AppItem
+		Public Property app As InovarMais.Core.Shared.AppItem
 		Public Property anoLetivo As Integer
 		Public Property proposta As TipoDadosRelatorioPAA
 		Public Property organizacao As OrganizacaoRelatorioPAA

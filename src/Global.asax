@@ -1,0 +1,1 @@
+<%@ Application Inherits="CalneVex.Global_asax" %>

@@ -1,0 +1,246 @@
+' Stand-in for Visual WebGUI (Gizmox.WebGUI.Forms): the data grid, its rows, columns and cell styles.
+' The grid raises its cell and sort events with the Visual WebGUI event data types and makes its rows
+' DataGridViewRow instances of this namespace. DataGridViewColumn is the class the typed columns derive
+' from; each typed column sets its WinForms cell template and hands its own members on to it.
+Imports System.Drawing
+Imports SWF = System.Windows.Forms
+
+Namespace Gizmox.WebGUI.Forms
+
+    Partial Public Class DataGridView
+        Inherits SWF.DataGridView
+
+        ''' <summary>Raised when the user changes which columns are visible in the column chooser.</summary>
+        Public Event ColumnChooserColumnsVisibilityChanged As EventHandler(Of ColumnChooserColumnsVisibilityChangedEventArgs)
+
+        Public Sub New()
+            RowTemplate = New DataGridViewRow()
+        End Sub
+
+        Public Property ShowColumnChooser As Boolean
+        Public Property UseInternalPaging As Boolean
+        Public Property ItemsPerPage As Integer
+        Public Property AllowDragTargetsPropagation As Boolean
+
+        ''' <summary>Raises ColumnChooserColumnsVisibilityChanged for the columns whose visibility the user changed.</summary>
+        Public Sub OnColumnChooserColumnsVisibilityChanged(changed As List(Of DataGridViewColumn))
+            RaiseEvent ColumnChooserColumnsVisibilityChanged(Me, New ColumnChooserColumnsVisibilityChangedEventArgs(changed))
+        End Sub
+
+        Private Shared Function Args(e As SWF.DataGridViewCellEventArgs) As DataGridViewCellEventArgs
+            Return If(TryCast(e, DataGridViewCellEventArgs), New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex))
+        End Function
+
+        Protected Overrides Sub OnCellClick(e As SWF.DataGridViewCellEventArgs)
+            MyBase.OnCellClick(Args(e))
+        End Sub
+
+        Protected Overrides Sub OnCellContentClick(e As SWF.DataGridViewCellEventArgs)
+            MyBase.OnCellContentClick(Args(e))
+        End Sub
+
+        Protected Overrides Sub OnCellDoubleClick(e As SWF.DataGridViewCellEventArgs)
+            MyBase.OnCellDoubleClick(Args(e))
+        End Sub
+
+        Protected Overrides Sub OnCellEndEdit(e As SWF.DataGridViewCellEventArgs)
+            MyBase.OnCellEndEdit(Args(e))
+        End Sub
+
+        Protected Overrides Sub OnCellValueChanged(e As SWF.DataGridViewCellEventArgs)
+            MyBase.OnCellValueChanged(Args(e))
+        End Sub
+
+        Protected Overrides Sub OnSortCompare(e As SWF.DataGridViewSortCompareEventArgs)
+            Dim g As New DataGridViewSortCompareEventArgs(e.Column, e.CellValue1, e.CellValue2, e.RowIndex1, e.RowIndex2)
+            MyBase.OnSortCompare(g)
+            e.SortResult = g.SortResult
+            e.Handled = g.Handled
+        End Sub
+
+    End Class
+
+    ''' <summary>A row of the grid (the grid's row template is one, and WinForms clones the template's type).</summary>
+    Public Class DataGridViewRow
+        Inherits SWF.DataGridViewRow
+    End Class
+
+    Public Class DataGridViewCellStyle
+        Inherits SWF.DataGridViewCellStyle
+    End Class
+
+    Public Class DataGridViewColumnHeaderCell
+        Inherits SWF.DataGridViewColumnHeaderCell
+    End Class
+
+    Public Class DataGridViewColumn
+        Inherits SWF.DataGridViewColumn
+
+        Public Sub New(cellTemplate As SWF.DataGridViewCell)
+            MyBase.New(cellTemplate)
+        End Sub
+
+        ''' <summary>Leaves the column out of the column chooser.</summary>
+        Public Property IsExcludedFromColumnChooser As Boolean
+    End Class
+
+    Public Class DataGridViewTextBoxColumn
+        Inherits DataGridViewColumn
+        Public Sub New()
+            MyBase.New(New SWF.DataGridViewTextBoxCell())
+        End Sub
+    End Class
+
+    ''' <summary>A text column whose values follow a mask (Mask).</summary>
+    Public Class DataGridViewMaskedTextBoxColumn
+        Inherits DataGridViewColumn
+        Public Sub New()
+            MyBase.New(New SWF.DataGridViewTextBoxCell())
+        End Sub
+
+        Public Property Mask As String
+    End Class
+
+    Public Class DataGridViewCheckBoxColumn
+        Inherits DataGridViewColumn
+        Public Sub New()
+            MyBase.New(New SWF.DataGridViewCheckBoxCell())
+        End Sub
+    End Class
+
+    Public Class DataGridViewButtonColumn
+        Inherits DataGridViewColumn
+        Public Sub New()
+            MyBase.New(New SWF.DataGridViewButtonCell())
+        End Sub
+    End Class
+
+    Public Class DataGridViewImageColumn
+        Inherits DataGridViewColumn
+        Public Sub New()
+            MyBase.New(New DataGridViewImageCell())
+        End Sub
+
+        Private ReadOnly Property Template As SWF.DataGridViewImageCell
+            Get
+                Return CType(CellTemplate, SWF.DataGridViewImageCell)
+            End Get
+        End Property
+
+        ''' <summary>The image of the cells that have no value of their own.</summary>
+        Public Property Image As Image
+            Get
+                Return CType(DefaultCellStyle.NullValue, Image)
+            End Get
+            Set(value As Image)
+                DefaultCellStyle.NullValue = value
+            End Set
+        End Property
+
+        Public Property ImageLayout As SWF.DataGridViewImageCellLayout
+            Get
+                Return Template.ImageLayout
+            End Get
+            Set(value As SWF.DataGridViewImageCellLayout)
+                Template.ImageLayout = value
+            End Set
+        End Property
+
+        Public Property ValuesAreIcons As Boolean
+            Get
+                Return Template.ValueIsIcon
+            End Get
+            Set(value As Boolean)
+                Template.ValueIsIcon = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>An image cell whose value may also be a ResourceHandle.</summary>
+    Public Class DataGridViewImageCell
+        Inherits SWF.DataGridViewImageCell
+
+        Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As SWF.DataGridViewCellStyle,
+                                                       valueTypeConverter As System.ComponentModel.TypeConverter, formattedValueTypeConverter As System.ComponentModel.TypeConverter,
+                                                       context As SWF.DataGridViewDataErrorContexts) As Object
+            Dim handle = TryCast(value, Common.Resources.ResourceHandle)
+            Return If(handle IsNot Nothing, handle.ToImage(), MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context))
+        End Function
+    End Class
+
+    Public Class DataGridViewComboBoxColumn
+        Inherits DataGridViewColumn
+        Public Sub New()
+            MyBase.New(New SWF.DataGridViewComboBoxCell())
+        End Sub
+
+        Private ReadOnly Property Template As SWF.DataGridViewComboBoxCell
+            Get
+                Return CType(CellTemplate, SWF.DataGridViewComboBoxCell)
+            End Get
+        End Property
+
+        Public Property DisplayStyleForCurrentCellOnly As Boolean
+            Get
+                Return Template.DisplayStyleForCurrentCellOnly
+            End Get
+            Set(value As Boolean)
+                Template.DisplayStyleForCurrentCellOnly = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>A column of links; ClientMode and Url are kept as set.</summary>
+    Public Class DataGridViewLinkColumn
+        Inherits DataGridViewColumn
+        Public Sub New()
+            MyBase.New(New SWF.DataGridViewLinkCell())
+        End Sub
+
+        Private ReadOnly Property Template As SWF.DataGridViewLinkCell
+            Get
+                Return CType(CellTemplate, SWF.DataGridViewLinkCell)
+            End Get
+        End Property
+
+        Public Property ClientMode As Boolean
+        Public Property Url As String
+
+        Public Property LinkColor As Color
+            Get
+                Return Template.LinkColor
+            End Get
+            Set(value As Color)
+                Template.LinkColor = value
+            End Set
+        End Property
+
+        Public Property ActiveLinkColor As Color
+            Get
+                Return Template.ActiveLinkColor
+            End Get
+            Set(value As Color)
+                Template.ActiveLinkColor = value
+            End Set
+        End Property
+
+        Public Property VisitedLinkColor As Color
+            Get
+                Return Template.VisitedLinkColor
+            End Get
+            Set(value As Color)
+                Template.VisitedLinkColor = value
+            End Set
+        End Property
+
+        Public Property TrackVisitedState As Boolean
+            Get
+                Return Template.TrackVisitedState
+            End Get
+            Set(value As Boolean)
+                Template.TrackVisitedState = value
+            End Set
+        End Property
+    End Class
+
+End Namespace

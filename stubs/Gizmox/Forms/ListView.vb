@@ -1,0 +1,229 @@
+' Stand-in for Visual WebGUI (Gizmox.WebGUI.Forms): the list view, its items and column headers. As in
+' Visual WebGUI, a cell can hold a control (SubItems.Add(control)), an item can carry a panel shown under
+' its row (Items.Add(control, text)), and items can be dragged onto the items named as their drag
+' targets, which raises DragDrop with DragDropEventArgs (Source, ExplicitTarget) on the target item.
+' The list view places the controls of its cells over the cells' bounds.
+Imports System.Drawing
+Imports System.Runtime.CompilerServices
+Imports SWF = System.Windows.Forms
+
+Namespace Gizmox.WebGUI.Forms
+
+    Partial Public Class ListView
+        Inherits SWF.ListView
+
+        Private WithEvents _layoutTimer As New SWF.Timer With {.Interval = 100}
+        Private _placed As New HashSet(Of SWF.Control)
+
+        Public Sub New()
+            AllowDrop = True
+        End Sub
+
+        Public Property DataMember As String
+        Public Property UseInternalPaging As Boolean
+
+        ''' <summary>The index of the first selected item, or -1.</summary>
+        Public ReadOnly Property SelectedIndex As Integer
+            Get
+                Return If(SelectedIndices.Count > 0, SelectedIndices(0), -1)
+            End Get
+        End Property
+
+        ''' <summary>The first selected item; setting it selects only that item.</summary>
+        Public Property SelectedItem As ListViewItem
+            Get
+                Return If(SelectedItems.Count > 0, CType(SelectedItems(0), ListViewItem), Nothing)
+            End Get
+            Set(value As ListViewItem)
+                SelectedItems.Clear()
+                value.Selected = True
+            End Set
+        End Property
+
+        Protected Overrides Sub OnItemCheck(e As SWF.ItemCheckEventArgs)
+            Dim g As New ItemCheckEventArgs(e.Index, e.NewValue, e.CurrentValue)
+            MyBase.OnItemCheck(g)
+            e.NewValue = g.NewValue
+        End Sub
+
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            _layoutTimer.Start()
+        End Sub
+
+        Protected Overrides Sub OnHandleDestroyed(e As EventArgs)
+            _layoutTimer.Stop()
+            MyBase.OnHandleDestroyed(e)
+        End Sub
+
+        ''' <summary>Places the controls of the cells over their cells, and each item's panel under its row.</summary>
+        Private Sub PlaceItemControls() Handles _layoutTimer.Tick
+            Dim shown As New HashSet(Of SWF.Control)
+            For Each item As ListViewItem In Items.OfType(Of ListViewItem)()
+                For Each cell In item.CellControls
+                    If cell.Key < item.SubItems.Count Then Place(cell.Value, item.SubItems(cell.Key).Bounds, shown)
+                Next
+                Dim panelItem = TryCast(item, ListViewPanelItem)
+                If panelItem IsNot Nothing Then
+                    Dim panel = CType(panelItem.Panel, SWF.Control)
+                    Place(panel, New Rectangle(item.Bounds.Left, item.Bounds.Bottom, ClientSize.Width, panel.Height), shown)
+                End If
+            Next
+            For Each c In _placed.Except(shown).ToList()
+                Controls.Remove(c)
+            Next
+            _placed = shown
+        End Sub
+
+        Private Sub Place(control As SWF.Control, bounds As Rectangle, shown As HashSet(Of SWF.Control))
+            If control.Parent IsNot Me Then Controls.Add(control)
+            If control.Bounds <> bounds Then control.Bounds = bounds
+            shown.Add(control)
+        End Sub
+
+        Protected Overrides Sub OnItemDrag(e As SWF.ItemDragEventArgs)
+            MyBase.OnItemDrag(e)
+            Dim item = TryCast(e.Item, ListViewItem)
+            If item IsNot Nothing AndAlso item.AllowDrag Then DoDragDrop(item, SWF.DragDropEffects.Move)
+        End Sub
+
+        Private Function DropTarget(e As SWF.DragEventArgs, ByRef source As ListViewItem) As ListViewItem
+            source = TryCast(e.Data.GetData(GetType(ListViewItem)), ListViewItem)
+            If source Is Nothing Then source = TryCast(e.Data.GetData(GetType(ListViewPanelItem)), ListViewItem)
+            Dim p = PointToClient(New Point(e.X, e.Y))
+            Dim target = TryCast(GetItemAt(p.X, p.Y), ListViewItem)
+            If source Is Nothing OrElse target Is Nothing OrElse Not target.AllowDrop Then Return Nothing
+            If source.DragTargets Is Nothing OrElse Not source.DragTargets.Contains(target) Then Return Nothing
+            If source.ExcludedDragTargets IsNot Nothing AndAlso source.ExcludedDragTargets.Contains(target) Then Return Nothing
+            Return target
+        End Function
+
+        Protected Overrides Sub OnDragOver(e As SWF.DragEventArgs)
+            MyBase.OnDragOver(e)
+            Dim source As ListViewItem = Nothing
+            e.Effect = If(DropTarget(e, source) Is Nothing, SWF.DragDropEffects.None, SWF.DragDropEffects.Move)
+        End Sub
+
+        Protected Overrides Sub OnDragDrop(e As SWF.DragEventArgs)
+            MyBase.OnDragDrop(e)
+            Dim source As ListViewItem = Nothing
+            Dim target = DropTarget(e, source)
+            If target IsNot Nothing Then target.OnDragDrop(New DragDropEventArgs(source, target))
+        End Sub
+
+    End Class
+
+    Public Class ListViewItem
+        Inherits SWF.ListViewItem
+        Implements Component
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(text As String)
+            MyBase.New(text)
+        End Sub
+
+        ''' <summary>Raised on the item an item was dropped on (Visual WebGUI drag and drop).</summary>
+        Public Event DragDrop As SWF.DragEventHandler Implements Component.DragDrop
+
+        Public Property CustomTemplate As String Implements Component.CustomTemplate
+        Public Property AllowDrag As Boolean
+        Public Property AllowDrop As Boolean
+        Public Property DragTargets As Component() Implements Component.DragTargets
+        Public Property ExcludedDragTargets As Component() Implements Component.ExcludedDragTargets
+
+        ''' <summary>The controls in the cells of the item, by subitem index.</summary>
+        Friend ReadOnly Property CellControls As New Dictionary(Of Integer, SWF.Control)
+
+        Public Shadows ReadOnly Property SubItems As ListViewSubItemCollection
+            Get
+                Return New ListViewSubItemCollection(Me)
+            End Get
+        End Property
+
+        Private Property Component_Tag As Object Implements Component.Tag
+            Get
+                Return Tag
+            End Get
+            Set(value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Public Sub OnDragDrop(e As DragEventArgs)
+            RaiseEvent DragDrop(Me, e)
+        End Sub
+
+        ''' <summary>The subitems of an item; a subitem may hold a control.</summary>
+        Public Class ListViewSubItemCollection
+            Private ReadOnly _owner As ListViewItem
+
+            Friend Sub New(owner As ListViewItem)
+                _owner = owner
+            End Sub
+
+            Private ReadOnly Property Items As SWF.ListViewItem.ListViewSubItemCollection
+                Get
+                    Return CType(_owner, SWF.ListViewItem).SubItems
+                End Get
+            End Property
+
+            Default Public ReadOnly Property Item(index As Integer) As SWF.ListViewItem.ListViewSubItem
+                Get
+                    Return Items(index)
+                End Get
+            End Property
+
+            Public ReadOnly Property Count As Integer
+                Get
+                    Return Items.Count
+                End Get
+            End Property
+
+            Public Function Add(text As String) As SWF.ListViewItem.ListViewSubItem
+                Return Items.Add(text)
+            End Function
+
+            ''' <summary>Adds a cell that holds the control.</summary>
+            Public Function Add(control As Control) As SWF.ListViewItem.ListViewSubItem
+                Dim subItem = Items.Add("")
+                _owner.CellControls(Items.Count - 1) = CType(control, SWF.Control)
+                Return subItem
+            End Function
+        End Class
+
+    End Class
+
+    ''' <summary>An item that carries a panel (a control) shown under its row.</summary>
+    Public Class ListViewPanelItem
+        Inherits ListViewItem
+
+        Public Sub New(panel As Control, text As String)
+            MyBase.New(text)
+            Me.Panel = panel
+        End Sub
+
+        Public ReadOnly Property Panel As Control
+    End Class
+
+    Public Module ListViewItemCollectionExtensions
+        ''' <summary>Adds an item with text that carries a panel (the control) shown under its row.</summary>
+        <Extension>
+        Public Function Add(items As SWF.ListView.ListViewItemCollection, panel As Control, text As String) As ListViewPanelItem
+            Dim item As New ListViewPanelItem(panel, text)
+            items.Add(item)
+            Return item
+        End Function
+    End Module
+
+    Public Class ColumnHeader
+        Inherits SWF.ColumnHeader
+
+        ''' <summary>What the column's cells hold (text, or controls).</summary>
+        Public Property Type As ListViewColumnType
+        Public Property ContentAlign As ExtendedHorizontalAlignment
+    End Class
+
+End Namespace
