@@ -3,7 +3,7 @@ Public Class Combo
     Private myAction As Action(Of String, String)
     Private p As PAAServices.Questionarios.Pergunta
 
-    Public Sub PopulateForm(p As PAAServices.Questionarios.Pergunta, valor As List(Of PAAServices.Questionarios.PerguntaComRespostas.Resposta), actOnChange As Action(Of String, String)) Implements EuSouUmaPergunta.PopulateForm
+    Public Sub PopulateForm(p As PAAServices.Questionarios.Pergunta, valor As List(Of PAAServices.Questionarios.PerguntaComRespostas.Resposta), actOnChange As Action(Of String, String))
         Me.p = p
         myAction = actOnChange
         Me.lblLegenda.Text = p.Texto

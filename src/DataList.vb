@@ -14,7 +14,7 @@ Public Class DataList
     Dim p As Questionarios.Pergunta
     Public Valor As New List(Of Questionarios.PerguntaComRespostas.Resposta)
 
-    Public Sub PopulateForm(p As Questionarios.Pergunta, valor As List(Of Questionarios.PerguntaComRespostas.Resposta)) Implements EuSouUmaPergunta.PopulateForm
+    Public Sub PopulateForm(p As Questionarios.Pergunta, valor As List(Of Questionarios.PerguntaComRespostas.Resposta))
         filled = False
 
         Me.p = p
@@ -253,7 +253,7 @@ Public Class DataList
         RaiseEvent EscolheuOpcao(Reposta().Respostas.Select(Function(x) x.ValorText.Substring(0, 10)).ToList)
     End Sub
 
-    Public Sub SetReadOnlyAndClearAnswers(enableOp As Boolean) Implements EuSouUmaPergunta.SetReadOnlyAndClearAnswers
+    Public Sub SetReadOnlyAndClearAnswers(enableOp As Boolean)
         ' Rows are collected first and removed afterwards, so the Controls collection is not
         ' changed while it is being enumerated.
         Dim lRemove As New List(Of Control)

@@ -76,6 +76,9 @@ Public Enum MenusList
     ''' </summary>
     <Description("")>
     empty
+    ''' <summary>No screen: the same value as empty.</summary>
+    <Description("")>
+    NA = empty
 
     <Description("Dossier de Propostas")>
     Dossier
@@ -172,6 +175,10 @@ Public Enum Periodo
     Periodo1
     Periodo2
     Periodo3
+    Todo_o_ano = Todos
+    Primeiro_Período = Periodo1
+    Segundo_Período = Periodo2
+    Terceiro_Período = Periodo3
 End Enum
 
 Public Enum TipoDocumento
@@ -189,6 +196,9 @@ Public Enum TipoOrdem
     MaisRecenteParaMaisAntigo
     <Description("Mais antigo » Mais recente")>
     MaisAntigoParaMaisRecente
+    ''' <summary>By id, the highest first: the newest first.</summary>
+    <Description("Mais recente » Mais antigo")>
+    idDesc = MaisRecenteParaMaisAntigo
 End Enum
 
 ''' <summary>

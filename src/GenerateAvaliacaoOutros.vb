@@ -74,10 +74,10 @@ Public Class GenerateAvaliacaoOutros
                     ' A question with IDAssociacao reads its answers under that key. The
                     ' answers are sorted as text and comma-joined, so answers "B" and "A" show
                     ' as "A,B".
-                    iitem.LinhaProposta = String.Join(",", Avaliacao.Respostas.Try(item.IDAssociacao, New Generic.List(Of PerguntaComRespostas.Resposta)()).Select(Function(x) x.ValorText).OrderBy(Function(t) t))
+                    iitem.LinhaProposta = String.Join(",", Avaliacao.Respostas.Try(item.IDAssociacao, New List(Of PerguntaComRespostas.Resposta)()).Select(Function(x) x.ValorText).OrderBy(Function(t) t))
                 Else
                     If Not Avaliacao.Respostas.ContainsKey(item.ID) Then Continue For
-                    iitem.LinhaProposta = String.Join(",", Avaliacao.Respostas.Try(item.ID, New Generic.List(Of PerguntaComRespostas.Resposta)()).Select(Function(x) x.ValorText).OrderBy(Function(t) t))
+                    iitem.LinhaProposta = String.Join(",", Avaliacao.Respostas.Try(item.ID, New List(Of PerguntaComRespostas.Resposta)()).Select(Function(x) x.ValorText).OrderBy(Function(t) t))
                 End If
                 iitem.Proposta = item.Texto
 
@@ -125,13 +125,13 @@ Public Class GenerateAvaliacaoOutros
         Dim quests = QuestionarioService.Get(UserSession.Get.AnoLetivo)
         Dim Questionario = quests.Where(Function(x) x.ID = AutoAvaliacao.ID).SelectMany(Function(x) x.Perguntas)
         Dim atv = New Atividade
-        Dim ddd As New Generic.Dictionary(Of String, List(Of PerguntaComRespostas.Resposta))()
+        Dim ddd As New Dictionary(Of String, List(Of PerguntaComRespostas.Resposta))()
         For Each item In Questionario
             If item.Ativo Then
                 If item.IDAssociacao <> "" Then
-                    ddd(item.IDAssociacao) = New Generic.List(Of PerguntaComRespostas.Resposta)()
+                    ddd(item.IDAssociacao) = New List(Of PerguntaComRespostas.Resposta)()
                 Else
-                    ddd(item.ID) = New Generic.List(Of PerguntaComRespostas.Resposta)()
+                    ddd(item.ID) = New List(Of PerguntaComRespostas.Resposta)()
                 End If
             End If
 
@@ -191,9 +191,9 @@ Public Class GenerateAvaliacaoOutros
                     If item.ID = "65c2705a-f8b0-42f8-bb3f-4a93eef4c592" Then Continue For
                     Dim iitem = New Formula()
                     If item.IDAssociacao <> "" Then
-                        iitem.LinhaProposta = String.Join(",", Avaliacao.Respostas.Try(item.IDAssociacao, New Generic.List(Of PerguntaComRespostas.Resposta)()).Select(Function(x) x.ValorText).OrderBy(Function(t) t))
+                        iitem.LinhaProposta = String.Join(",", Avaliacao.Respostas.Try(item.IDAssociacao, New List(Of PerguntaComRespostas.Resposta)()).Select(Function(x) x.ValorText).OrderBy(Function(t) t))
                     Else
-                        iitem.LinhaProposta = String.Join(",", Avaliacao.Respostas.Try(item.ID, New Generic.List(Of PerguntaComRespostas.Resposta)()).Select(Function(x) x.ValorText).OrderBy(Function(t) t))
+                        iitem.LinhaProposta = String.Join(",", Avaliacao.Respostas.Try(item.ID, New List(Of PerguntaComRespostas.Resposta)()).Select(Function(x) x.ValorText).OrderBy(Function(t) t))
                     End If
                     iitem.Proposta = item.Texto
 

@@ -188,7 +188,7 @@ Partial Public Class Inicial
     End Sub
 
 
-    Public ReadOnly Property Identity As String Implements IHandle(Of MenuClicked).Identity, IHandle(Of ChangeHeaderVisibility).Identity, IHandle(Of ShowObjectivos).Identity, IHandle(Of ShowDetails).Identity
+    Public ReadOnly Property Identity As String Implements IHandle(Of MenuClicked).Identity
         Get
             ' All four handlers share the session ID as their identity.
             Return Me.SessionId

@@ -85,9 +85,9 @@ Public Class JFiltros
     End Function
 
     Private Sub btExcel_Click(sender As Object, e As EventArgs) Handles btExcel.Click
+        vm.SetFilters(GetFilters)
         Me.Close()
         Me.Dispose()
-        vm.SetFilters(GetFilters)
         Bus.Publish(Of BusMsgs.FiltrosAvancadosAplicados)(New BusMsgs.FiltrosAvancadosAplicados(SessionId))
     End Sub
 

@@ -39,9 +39,9 @@ Public Class JFiltrosParticipantes
     End Function
 
     Private Sub btExcel_Click(sender As Object, e As EventArgs) Handles btExcel.Click
+        vm.SetFilters(GetFilters)
         Me.Close()
         Me.Dispose()
-        vm.SetFilters(GetFilters)
         Bus.Publish(New BusMsgs.FiltrosAvancadosAplicados(Me.SessionId))
     End Sub
 

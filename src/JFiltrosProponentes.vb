@@ -69,9 +69,9 @@ Public Class JFiltrosProponentes
     End Function
 
     Private Sub btExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btExcel.Click
+        vm.SetFilters(GetFilters)
         Me.Close()
         Me.Dispose()
-        vm.SetFilters(GetFilters)
         Bus.Publish(New BusMsgs.FiltrosAvancadosAplicados(MyBase.SessionId))
 
     End Sub

@@ -20,4 +20,9 @@ Public Class JHistorico
         txtMotivo.Visible = False
     End Sub
 
+    ''' <summary>The activity's history, oldest first.</summary>
+    Public Sub Populate(atividade As PAAServices.Atividades.Atividade)
+        Populate(atividade.ListaHistorico.OrderBy(Function(h) h.Data).Select(Function(h) h.ToString()).ToList())
+    End Sub
+
 End Class

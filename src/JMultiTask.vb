@@ -20,6 +20,33 @@ Partial Public Class JMultiTask
     End Sub
 
 
+    ''' <summary>
+    ''' Lists, unticked, the activities the chosen action applies to: the proposals waiting for
+    ''' approval, the approved or evaluated activities not yet published, or those not yet plurianual.
+    ''' </summary>
+    Private Sub Fill()
+        DG.Rows.Clear()
+
+        Dim lista As IEnumerable(Of Atividade)
+        If rbtAprovar.Checked Then
+            lista = lDados.Where(Function(a) a.EstadoAtivade = EstadoAtivade.Submetida OrElse a.EstadoAtivade = EstadoAtivade.Validada)
+        ElseIf rbtPublicar.Checked Then
+            lista = lDados.Where(Function(a) Not a.Publicado AndAlso (a.EstadoAtivade = EstadoAtivade.Aprovada OrElse a.EstadoAtivade = EstadoAtivade.Avaliada))
+        Else
+            lista = lDados.Where(Function(a) Not a.Plurianual AndAlso (a.EstadoAtivade = EstadoAtivade.Aprovada OrElse a.EstadoAtivade = EstadoAtivade.Avaliada))
+        End If
+
+        For Each a In lista
+            DG.Rows.Add(False, a.Nome,
+                        String.Join(", ", a.PublicoAlvo.Select(Function(p) p.GetDescription)),
+                        String.Join(", ", a.Turmas.Select(Function(t) t.Nome)),
+                        String.Join(", ", a.Alunos),
+                        String.Join(", ", a.Datas),
+                        a.EstadoAtivade.GetDescription)
+            DG.LastRow.Tag = a
+        Next
+    End Sub
+
     Private Sub rbtAprovar_CheckedChanged(sender As Object, e As EventArgs) Handles rbtAprovar.CheckedChanged, rbtPublicar.CheckedChanged, rbtPlurianual.CheckedChanged
 
         ' Skips refilling while there is no data.

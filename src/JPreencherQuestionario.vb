@@ -6,6 +6,7 @@ Imports InovarMais.Core.Web
 Imports PAAServices
 Imports PAAServices.Questionarios
 Imports PAAServices.Utilizadores
+Imports CalneVex.Utils
 
 ''' <summary>
 ''' A single form serves both the proposal questionnaire and the self-evaluation questionnaire. One

@@ -188,7 +188,7 @@ Public Class JRedacaoAvaliacaoPAA
 
     Private Sub btComentar_Click(sender As Object, e As EventArgs) Handles btComentar.Click
         If _plano.AnoLetivo < 2019 Then
-            Using frm As New JConfigTextosImpressao
+            Using frm As New JConfigTextosImpressao2019
                 frm.Populate(Impressao.TipoTextos.GraficosAvaliacao, _plano.AnoLetivo)
                 frm.ShowDialog()
             End Using

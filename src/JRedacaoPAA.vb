@@ -161,7 +161,7 @@ Public Class JRedacaoPAA
     End Sub
 
     Private Sub btComentar_Click(sender As Object, e As EventArgs) Handles btComentar.Click
-        Using frm = New JConfigTextosImpressao()
+        Using frm = New JConfigTextosImpressao2019()
             frm.Populate(TipoTextos.ComentarioEstatistica, _plano.AnoLetivo)
             frm.ShowDialog()
         End Using

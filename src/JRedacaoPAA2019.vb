@@ -124,7 +124,7 @@ Public Class JRedacaoPAA2019
     Private Sub SaiDaJanela()
         changesToSave = False
         Me.Close()
-        mSuperior.Dispose()
+        Me.Dispose()
     End Sub
 
     Private Sub txtNomeArea_TextChanged(sender As Object, e As EventArgs) Handles txtNomeArea.TextChanged

@@ -11,7 +11,7 @@ Public Class ListCheckBoxs
     Public Event SelecionouCoisa(l As List(Of PerguntaComRespostas.Resposta))
 
 
-    Public Sub PopulateForm(p As Pergunta, valores As List(Of PerguntaComRespostas.Resposta), actOnChange As Action(Of String, List(Of String))) Implements EuSouUmaPergunta.PopulateForm
+    Public Sub PopulateForm(p As Pergunta, valores As List(Of PerguntaComRespostas.Resposta), actOnChange As Action(Of String, List(Of String)))
         ' Cleared before items are added and set again only at the end, so no change is signalled
         ' while the form is being filled.
         filled = False

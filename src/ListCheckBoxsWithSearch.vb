@@ -82,7 +82,7 @@ Public Class ListCheckBoxsWithSearch
             Dim checked As Boolean = Me.Valor.Where(Function(x) x.ID = o.ID).Count > 0
             ' If any stored answer has no ID, every option is matched against the stored answers
             ' by text instead of by ID.
-            If Me.Valor.Where(Of PerguntaComRespostas.Resposta)(Function(x) x.ID = Nothing).Count > 0 Then
+            If Me.Valor.Where(Function(x) x.ID = Nothing).Count > 0 Then
                 checked = Me.Valor.Where(Function(x) x.ValorText = o.Valor).Count > 0
             End If
 

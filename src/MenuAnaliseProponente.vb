@@ -6,7 +6,7 @@ Public Class MenuAnaliseProponente
     Implements ImMenu
 
 
-    Public Sub Populate()
+    Public Sub Populate() Implements ImMenu.Populate
         Me.Flow.Controls.Clear()
         UI.DisposeChildren(Me.Flow)
 

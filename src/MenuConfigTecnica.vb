@@ -31,7 +31,7 @@ Public Class MenuConfigTecnica
 
             ' The URL is lowercased, then cut at the first "route", or else at "inicial.wgx"; if
             ' neither occurs, the whole URL is kept as the base.
-            Dim urlFull As String = Web.HttpContext.Current.Request.Url.OriginalString.ToLower
+            Dim urlFull As String = System.Web.HttpContext.Current.Request.Url.OriginalString.ToLower
             Dim split1 As String = urlFull
             If urlFull.Contains("route") Then
                 split1 = Split(urlFull, "route")(0)
@@ -133,7 +133,7 @@ Public Class MenuConfigTecnica
         lista.Add(email)
         ' The login is also the sender, with no copies. An empty result means no error; a
         ' non-numeric port throws here.
-        Dim message As String = New PAAServices.Email.EmailService().Send_Implementation(escola.SMTP, escola.LoginSMTP, escola.PasswSMTP, Convert.ToInt32(escola.PortaSMTP), escola.SMTPEnableSSL, "Teste PAA", "Sou email de teste.", escola.LoginSMTP, lista.ToArray, New List(Of String).ToArray)
+        Dim message As String = New PAAServices.Email.EmailService().Send_Implementation(escola.SMTP, escola.LoginSMTP, escola.PasswSMTP, Convert.ToInt32(escola.PortaSMTP), escola.SMTPEnableSSL, "Teste PAA", "Sou email de teste.", escola.LoginSMTP, lista.ToArray, New List(Of String)().ToArray)
         If Not String.IsNullOrEmpty(message) Then
             MyMsgBig.W(message)
         Else

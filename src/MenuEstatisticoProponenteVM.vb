@@ -1,7 +1,6 @@
 Imports PAAServices
-Imports InovarMais.Core.Extensions
 Imports InovarMais.Core.Extensions.Collections
-Imports ServiceStack.Common
+Imports ServiceStack
 
 Public Class MenuEstatisticoProponenteVM
 

@@ -7,9 +7,8 @@ Imports Gizmox.WebGUI.Forms.Professional
 Imports Gizmox.WebGUI.Forms.Themes
 Imports System.Linq
 Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
 Imports InovarMais.Core.Extensions.Collections
-Imports ServiceStack.Common
+Imports ServiceStack
 Imports PAAServices
 Imports PAAServices.Atividades 
 
@@ -30,6 +29,7 @@ Public Class MenuEstatisticoVM
     Enum FilterType
         Combo
         Text
+        List = Combo
     End Enum
 
     ''' <summary>
@@ -105,7 +105,7 @@ Public Class MenuEstatisticoVM
         ' GetDataSource.
         Dim Dados = lDados.DeepClone()
 
-        For Each filter In filtros
+        For Each filter As KeyValuePair(Of String, List(Of String)) In filtros
 
             'Se nao tivermos nenhum valor para usar no filtro, ignoramos o filtro
             If filter.Value.Count > 0 AndAlso filter.Value.First = "" Then

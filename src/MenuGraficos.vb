@@ -60,7 +60,7 @@ Public Class MenuGraficos
         Bus.Register(Of BusMsgs.RefreshGraficos)(Me)
     End Sub
 
-    Public ReadOnly Property Identity As String Implements IHandle(Of BusMsgs.EstatisticaDataChanged).Identity, IHandle(Of BusMsgs.RefreshGraficos).Identity
+    Public ReadOnly Property Identity As String Implements IHandle(Of BusMsgs.EstatisticaDataChanged).Identity
         Get
             Return SessionId
         End Get

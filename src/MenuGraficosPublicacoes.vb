@@ -68,7 +68,7 @@ Public Class MenuGraficosPublicacoes
         Bus.Register(Of RefreshGraficos)(Me)
     End Sub
 
-    Public ReadOnly Property Identity As String Implements IHandle(Of EstatisticaDataChanged).Identity, IHandle(Of RefreshGraficos).Identity
+    Public ReadOnly Property Identity As String Implements IHandle(Of EstatisticaDataChanged).Identity
         Get
             Return SessionId
         End Get

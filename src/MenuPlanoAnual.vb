@@ -1,5 +1,6 @@
 Imports Gizmox.WebGUI.Forms
 Imports InovarMais.Core
+Imports InovarMais.Core.Bus
 Imports InovarMais.Core.Extensions
 Imports InovarMais.Core.Web
 Imports PAAServices

@@ -238,6 +238,61 @@ Public Class MenuPropostas
         AddHandler cmbEstado.SelectedValueChanged, Sub() FillGrid()
     End Sub
 
+    ''' <summary>
+    ''' Fills DG with the filtered and ordered proposals (state, order and search of the toolbar), one
+    ''' answer per question column, the activity in the row's Tag. An action the profile cannot take in
+    ''' the row's state shows no icon; a published row shows the unpublish icon, a closed one the lock,
+    ''' a row without attachments no attachment icon. The lower grid is filled again too.
+    ''' </summary>
+    Private Sub FillGrid()
+        DG.Rows.Clear()
+        Dim semIcone As New Bitmap(1, 1)
+        Dim acoes = {funcEditar, funcApagar, funcAvaliar, funcAprovar, funcDevolver, funcPublicar, funcCancelar, funcLock}
+
+        For Each registo In vm.GetAwsomeData(cmbEstado.SelectedValue, cmbOrdem.SelectedValue, txtPesquisa.Text)
+            Dim rWasFilled As New List(Of Integer)
+            Dim dgrLinha As New List(Of Object)
+
+            For Each col As DataGridViewColumn In DG.Columns
+                If col.HeaderText.Trim = "" Then
+                    dgrLinha.Add(Nothing)
+                Else
+                    Dim Resposta As String = registo.GetAnswer(col.Name)
+                    If TextValidator.ContainsInvalidCharacters(Resposta) Then
+                        Resposta = "<Conteúdo impossível de apresentar (por exemplo, por conter caracteres, formatações ou símbolos  não representáveis).>"
+                        rWasFilled.Add(col.Index)
+                    End If
+                    dgrLinha.Add(Resposta)
+                End If
+            Next
+
+            DG.Rows.Add(dgrLinha.ToArray)
+            Dim linha = DG.LastRow
+            linha.Tag = registo
+            For Each coloredCellId In rWasFilled
+                linha.Cells(coloredCellId).Style.ForeColor = Color.DarkRed
+            Next
+
+            Dim permissoes = New Permissoes().GetPermissions(UserSession.Get.currentProfile.ID, registo.EstadoAtivade)
+            For Each acao In acoes
+                If Not permissoes(acao.Name) Then linha.Cells(acao.Name).Value = semIcone
+            Next
+            If registo.Publicado AndAlso permissoes(funcPublicar.Name) Then linha.Cells(funcPublicar.Name).Value = MyResources.GetIcon(MyResourcesIcons.despublicar)
+            If registo.Locked Then linha.Cells(funcLock.Name).Value = MyResources.GetIcon(MyResourcesIcons.lock)
+            If registo.Anexos.Count = 0 Then linha.Cells(dgtTemAnexo.Name).Value = semIcone
+            linha.Height = 25
+        Next
+
+        lblNRegistos.Text = DG.Rows.Count & " registo(s)"
+        FillDGDinamizadores()
+    End Sub
+
+    ''' <summary>Shows the activities still to be evaluated: the approved ones.</summary>
+    Private Sub FillWithPorAval()
+        cmbEstado.SelectedValue = PAAServices.Atividades.EstadoAtivade.Aprovada.GetDescription
+        FillGrid()
+    End Sub
+
     Private Sub FillDGDinamizadores()
         ResizeColumnsDinamizadores()
         DGDinamizador.Rows.Clear()

@@ -33,7 +33,7 @@ Public Class MenuUnidadeOrganica
         '              DESTAQUES
         '===============================================
         'CARREGA MENU DE DESTAQUES
-        Dim mDestaques As New MenuDestaques()
+        Dim mDestaques As New InovarDestaques.EditorDestaques()
         mDestaques.Dock = DockStyle.Fill
 
         'CARREGA DEFINIÇÕES DE ESTILO

@@ -1,3 +1,5 @@
+Imports PAAServices.Atividades
+
 Public Class Permissoes
 
     ''' <summary>
@@ -44,6 +46,29 @@ Public Class Permissoes
                 result("funcApagar") = True
         End Select
 
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' The rights on one activity: what the profile can do (GetAllICanDo), kept only in the states
+    ''' where the action applies. Drafts, returned and pending proposals are edited and deleted, and
+    ''' approved ones edited after approval; pending proposals are approved, validated (Validador:
+    ''' submitted ones only) or returned, and evaluated ones taken back to approved; approved activities
+    ''' are evaluated, and approved or evaluated ones published and closed to the participants'
+    ''' evaluation; cancelling is for the proposals not yet realised; a Gestor deletes in any state.
+    ''' </summary>
+    Function GetPermissions(perfil As Integer, estado As EstadoAtivade) As Dictionary(Of String, Boolean)
+        Dim result = GetAllICanDo(perfil)
+        Dim emEstado = Function(estados As EstadoAtivade()) estados.Contains(estado)
+        result("funcEditar") = result("funcEditar") AndAlso emEstado({EstadoAtivade.Nova, EstadoAtivade.Submetida, EstadoAtivade.Validada, EstadoAtivade.Devolvida, EstadoAtivade.Aprovada})
+        result("funcApagar") = result("funcApagar") AndAlso (perfil = 4 OrElse emEstado({EstadoAtivade.Nova, EstadoAtivade.Submetida, EstadoAtivade.Validada, EstadoAtivade.Devolvida}))
+        result("funcAvaliar") = result("funcAvaliar") AndAlso emEstado({EstadoAtivade.Aprovada})
+        result("funcAprovar") = result("funcAprovar") AndAlso If(perfil = 3, emEstado({EstadoAtivade.Submetida}), emEstado({EstadoAtivade.Submetida, EstadoAtivade.Validada}))
+        result("funcDevolver") = result("funcDevolver") AndAlso emEstado({EstadoAtivade.Submetida, EstadoAtivade.Validada, EstadoAtivade.Avaliada})
+        result("funcPublicar") = result("funcPublicar") AndAlso emEstado({EstadoAtivade.Aprovada, EstadoAtivade.Avaliada})
+        result("funcDespublicar") = result("funcDespublicar") AndAlso emEstado({EstadoAtivade.Aprovada, EstadoAtivade.Avaliada})
+        result("funcCancelar") = result("funcCancelar") AndAlso emEstado({EstadoAtivade.Submetida, EstadoAtivade.Validada, EstadoAtivade.Devolvida, EstadoAtivade.Aprovada})
+        result("funcLock") = result("funcLock") AndAlso emEstado({EstadoAtivade.Aprovada, EstadoAtivade.Avaliada})
         Return result
     End Function
 

@@ -74,6 +74,10 @@ Public Module UiExtensions
         DataGrids.SetDataSource(c, dt, valueMember, displayMember)
     End Sub
 
+    Public Sub SetDataSource(c As ComboBox, dt As DataTable, valueMember As String, displayMember As String)
+        DataGrids.SetDataSource(c, dt, valueMember, displayMember)
+    End Sub
+
     Public Sub SortCompareInt(dg As DataGridView, e As DataGridViewSortCompareEventArgs)
         DataGrids.SortCompareInt(dg, e)
     End Sub

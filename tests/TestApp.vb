@@ -20,6 +20,8 @@ Public Module TestApp
             Dim t = CStr(r("t"))
             SQL.X(BdItem.Basico, If(TabelasExternas.Contains(t, StringComparer.OrdinalIgnoreCase), "TRUNCATE TABLE `", "DROP TABLE `") & t & "`")
         Next
+        ' The program keeps the users' names in memory: a database emptied under it is read anew.
+        UserNameCache.ClearHashUtilizadores()
     End Sub
 
     ''' <summary>What start/ does before it shows the forms: the web context, then Application_Start.</summary>

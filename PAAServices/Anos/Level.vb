@@ -22,6 +22,16 @@ Namespace Anos
         Public Shared Function GetLevelByID(id As Integer) As Level
             Return All.FirstOrDefault(Function(x) x.ID = id)
         End Function
+
+        ''' <summary>Two grades are the same grade when their IDs are (the catalogue is read afresh each time).</summary>
+        Public Overrides Function Equals(obj As Object) As Boolean
+            Dim o = TryCast(obj, Level)
+            Return o IsNot Nothing AndAlso o.ID = ID
+        End Function
+
+        Public Overrides Function GetHashCode() As Integer
+            Return ID
+        End Function
     End Class
 
 End Namespace

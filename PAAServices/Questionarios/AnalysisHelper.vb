@@ -22,12 +22,11 @@ Namespace Questionarios
                                       .PodeSerApagado = False, .PodeSerDesativada = False}
         End Function
 
+        ''' <summary>The computed columns shown; the proponent and the creation date are in the analysis data only, for the advanced filters.</summary>
         Private Shared Function Colunas() As List(Of Pergunta)
             Return New List(Of Pergunta) From {
                 Coluna(ColunaNumero, "N.º", TipoDeResposta.Inteiro),
-                Coluna(ColunaEstado, "Estado", TipoDeResposta.Combo),
-                Coluna(ColunaProponente, "Proponente", TipoDeResposta.Combo),
-                Coluna(ColunaDataCriacao, "Data de criação", TipoDeResposta.Data)}
+                Coluna(ColunaEstado, "Estado", TipoDeResposta.Combo)}
         End Function
 
         Private Shared Function Perguntas(anoLetivo As Integer, idQuestionario As String) As List(Of Pergunta)

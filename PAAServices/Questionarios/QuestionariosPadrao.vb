@@ -74,11 +74,12 @@ Namespace Questionarios
                     P("0588ae86-ffd7-448c-8249-25c0abbf6c77", "Comentário", TipoDeResposta.Texto, 4, podeSerApagado:=True)}}
         End Function
 
+        ''' <summary>No Semáforo question here: the participants' export (ExpExcel) reads each student's answer to every Semáforo question.</summary>
         Friend Function HeteroAvaliacaoNaoAlunosPadrao() As Questionario
             Return New Questionario With {
                 .ID = Questionarios.HeteroAvaliacaoNaoAlunos.ID, .Nome = Questionarios.HeteroAvaliacaoNaoAlunos.Nome, .Ordem = 4,
                 .Perguntas = New List(Of Pergunta) From {
-                    P("d415ddb6-f698-4d8c-b0df-5959926406ad", "Apreciação global da atividade", TipoDeResposta.Semaforo, 1, obrigatoria:=True, podeSerApagado:=True, opcoes:=Escala()),
+                    P("d415ddb6-f698-4d8c-b0df-5959926406ad", "Apreciação global da atividade", TipoDeResposta.Combo, 1, obrigatoria:=True, podeSerApagado:=True, opcoes:=Escala()),
                     P("e6f05038-c3df-48b8-807c-4abd648a256b", "A atividade cumpriu os objetivos propostos", TipoDeResposta.Combo, 2, obrigatoria:=True, podeSerApagado:=True,
                       opcoes:={"Sim", "Parcialmente", "Não"}),
                     P("4d8d9a13-db65-4d0a-a3b8-a205aa07898e", "Sugestões", TipoDeResposta.Texto, 3, podeSerApagado:=True)}}

@@ -10,7 +10,8 @@ CREATE TABLE IF NOT EXISTS Utilizador (
 -- One row per user whose profiles were set (also when set to none).
 CREATE TABLE IF NOT EXISTS PerfilUtilizador (
     IdUtilizador INT NOT NULL PRIMARY KEY,
-    DataAlteracao DATETIME NOT NULL
+    -- Microseconds: compared with the moment a teacher was found deactivated (ProfessoresQueForamDesativados).
+    DataAlteracao DATETIME(6) NOT NULL
 );
 
 CREATE TABLE IF NOT EXISTS PerfilUtilizadorPerfil (

@@ -15,6 +15,7 @@ CREATE TABLE IF NOT EXISTS AnoLetivo (
     UNIQUE KEY UX_AnoLetivo_Inteiro (AnoLetivoInteiro)
 );
 
+-- Momento ids start at 6: ids 1 and 5 are read as the plan's generic / diagnostic text ids by the PAA document.
 CREATE TABLE IF NOT EXISTS Momento (
     Id INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
     AnoLetivo INT NOT NULL,
@@ -24,7 +25,7 @@ CREATE TABLE IF NOT EXISTS Momento (
     Ativo TINYINT(1) NOT NULL DEFAULT 1,
     Ordem INT NOT NULL DEFAULT 0,
     KEY IX_Momento_Ano (AnoLetivo)
-);
+) AUTO_INCREMENT = 6;
 
 CREATE TABLE IF NOT EXISTS Turma (
     Id INT NOT NULL AUTO_INCREMENT PRIMARY KEY,

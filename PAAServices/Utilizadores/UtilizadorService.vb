@@ -23,6 +23,7 @@ Namespace Utilizadores
             SQL.X(BdItem.Basico, "INSERT INTO Utilizador (Id, Nome, AlteradoPor, AlteradoEm) VALUES (@id, @nome, @por, NOW()) " &
                                  "ON DUPLICATE KEY UPDATE Nome = VALUES(Nome), AlteradoPor = VALUES(AlteradoPor), AlteradoEm = VALUES(AlteradoEm)",
                   New SqlParameter("@id", idUtilizador), New SqlParameter("@nome", nome), New SqlParameter("@por", utilizador))
+            UserNameCache.AddItem(idUtilizador, nome)
         End Sub
 
         ''' <summary>

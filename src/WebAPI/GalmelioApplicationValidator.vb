@@ -2,7 +2,7 @@ Imports Nancy
 
 
 Namespace WebAPI
-	Public Class GalmelioApplicationValidator
+	Public Class InovarApplicationValidator
 
 		Private Const headerKey As String = "RequestAppKey"
 

@@ -31,7 +31,8 @@ Namespace InovarMais.Core.Extensions
 
         <Extension>
         Public Function To_ddmmyyyy_ZeroPadded(d As Date) As String
-            Return d.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
+            ' The callers' shape: "03-10-2016" (the dates of an activity, "03-10-2016 das 08:00 às 17:00").
+            Return d.ToString("dd-MM-yyyy", CultureInfo.InvariantCulture)
         End Function
 
         <Extension>

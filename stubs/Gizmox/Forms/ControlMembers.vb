@@ -29,6 +29,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A form takes a colour that is not opaque as opaque.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then value = Drawing.Color.FromArgb(255, value)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -144,6 +155,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -261,6 +283,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -376,6 +409,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -493,6 +537,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -608,6 +663,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -725,6 +791,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -840,6 +917,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -957,6 +1045,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -1072,6 +1171,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -1189,6 +1299,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -1304,6 +1425,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -1421,6 +1553,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -1536,6 +1679,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -1653,6 +1807,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -1768,6 +1933,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -1885,6 +2061,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -2000,6 +2187,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -2117,6 +2315,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -2233,6 +2442,17 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
 
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
+
         Private Property Component_Tag As Object Implements Component.Tag
             Get
                 Return Tag
@@ -2348,6 +2568,17 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub RegisterClientAction(action As String, ParamArray args As String())
             AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
         End Sub
+
+        ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                MyBase.BackColor = value
+            End Set
+        End Property
 
         Private Property Component_Tag As Object Implements Component.Tag
             Get
@@ -2466,6 +2697,17 @@ Namespace Gizmox.WebGUI.Forms
             Public Sub RegisterClientAction(action As String, ParamArray args As String())
                 AddHandler Click, Sub() DesktopHost.RunClientAction(action, args)
             End Sub
+
+            ''' <summary>A colour that is not opaque shows the parent through the control.</summary>
+            Public Overrides Property BackColor As Drawing.Color
+                Get
+                    Return MyBase.BackColor
+                End Get
+                Set(value As Drawing.Color)
+                    If value.A < 255 Then SetStyle(SWF.ControlStyles.SupportsTransparentBackColor, True)
+                    MyBase.BackColor = value
+                End Set
+            End Property
 
             Private Property Component_Tag As Object Implements Component.Tag
                 Get

@@ -31,6 +31,27 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class ComboBox
         Inherits SWF.ComboBox
 
+        ''' <summary>
+        ''' As on the server, the list binds to its data source at once, before the combo is placed on a form
+        ''' (a selected value set early is kept), and each combo keeps its own position in the list.
+        ''' </summary>
+        Public Sub New()
+            BindingContext = New SWF.BindingContext()
+        End Sub
+
+        ''' <summary>
+        ''' The value of the selected item. A list keyed by an enum keeps the enum's number (as a data table
+        ''' does), so an enum value selects the item of its number, as on the server.
+        ''' </summary>
+        Public Shadows Property SelectedValue As Object
+            Get
+                Return MyBase.SelectedValue
+            End Get
+            Set(value As Object)
+                MyBase.SelectedValue = If(TypeOf value Is [Enum], Convert.ChangeType(value, [Enum].GetUnderlyingType(value.GetType())), value)
+            End Set
+        End Property
+
         Public ReadOnly Property Draggable As New DraggableSettings
 
         Public Class DraggableSettings

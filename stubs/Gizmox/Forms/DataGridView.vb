@@ -13,6 +13,13 @@ Namespace Gizmox.WebGUI.Forms
         ''' <summary>Raised when the user changes which columns are visible in the column chooser.</summary>
         Public Event ColumnChooserColumnsVisibilityChanged As EventHandler(Of ColumnChooserColumnsVisibilityChangedEventArgs)
 
+        ' The cell events, with the Visual WebGUI event data type.
+        Public Shadows Event CellClick As DataGridViewCellEventHandler
+        Public Shadows Event CellContentClick As DataGridViewCellEventHandler
+        Public Shadows Event CellDoubleClick As DataGridViewCellEventHandler
+        Public Shadows Event CellEndEdit As DataGridViewCellEventHandler
+        Public Shadows Event CellValueChanged As DataGridViewCellEventHandler
+
         Public Sub New()
             RowTemplate = New DataGridViewRow()
         End Sub
@@ -32,24 +39,63 @@ Namespace Gizmox.WebGUI.Forms
         End Function
 
         Protected Overrides Sub OnCellClick(e As SWF.DataGridViewCellEventArgs)
-            MyBase.OnCellClick(Args(e))
+            Dim g = Args(e)
+            MyBase.OnCellClick(g)
+            RaiseEvent CellClick(Me, g)
         End Sub
 
         Protected Overrides Sub OnCellContentClick(e As SWF.DataGridViewCellEventArgs)
-            MyBase.OnCellContentClick(Args(e))
+            Dim g = Args(e)
+            MyBase.OnCellContentClick(g)
+            RaiseEvent CellContentClick(Me, g)
         End Sub
 
         Protected Overrides Sub OnCellDoubleClick(e As SWF.DataGridViewCellEventArgs)
-            MyBase.OnCellDoubleClick(Args(e))
+            Dim g = Args(e)
+            MyBase.OnCellDoubleClick(g)
+            RaiseEvent CellDoubleClick(Me, g)
         End Sub
 
         Protected Overrides Sub OnCellEndEdit(e As SWF.DataGridViewCellEventArgs)
-            MyBase.OnCellEndEdit(Args(e))
+            Dim g = Args(e)
+            MyBase.OnCellEndEdit(g)
+            RaiseEvent CellEndEdit(Me, g)
         End Sub
 
         Protected Overrides Sub OnCellValueChanged(e As SWF.DataGridViewCellEventArgs)
-            MyBase.OnCellValueChanged(Args(e))
+            If _adicionandoLinha Then Return
+            Dim g = Args(e)
+            MyBase.OnCellValueChanged(g)
+            RaiseEvent CellValueChanged(Me, g)
         End Sub
+
+        ''' <summary>True while Rows.Add(values) fills a new row: its values are no change of a cell (as in Visual WebGUI).</summary>
+        Private _adicionandoLinha As Boolean
+
+        Protected Overrides Function CreateRowsInstance() As SWF.DataGridViewRowCollection
+            Return New Linhas(Me)
+        End Function
+
+        ''' <summary>Rows.Add(values) fills the new row without raising CellValueChanged (Mono adds the row before its values).</summary>
+        Private Class Linhas
+            Inherits SWF.DataGridViewRowCollection
+
+            Private ReadOnly _grelha As DataGridView
+
+            Public Sub New(grelha As DataGridView)
+                MyBase.New(grelha)
+                _grelha = grelha
+            End Sub
+
+            Public Overrides Function Add(ParamArray values() As Object) As Integer
+                _grelha._adicionandoLinha = True
+                Try
+                    Return MyBase.Add(values)
+                Finally
+                    _grelha._adicionandoLinha = False
+                End Try
+            End Function
+        End Class
 
         Protected Overrides Sub OnSortCompare(e As SWF.DataGridViewSortCompareEventArgs)
             Dim g As New DataGridViewSortCompareEventArgs(e.Column, e.CellValue1, e.CellValue2, e.RowIndex1, e.RowIndex2)
@@ -82,6 +128,16 @@ Namespace Gizmox.WebGUI.Forms
 
         ''' <summary>Leaves the column out of the column chooser.</summary>
         Public Property IsExcludedFromColumnChooser As Boolean
+
+        ''' <summary>The column's width; a width below the least (as screens compute for a narrow grid) gives the least.</summary>
+        Public Shadows Property Width As Integer
+            Get
+                Return MyBase.Width
+            End Get
+            Set(value As Integer)
+                MyBase.Width = Math.Max(value, MinimumWidth)
+            End Set
+        End Property
     End Class
 
     Public Class DataGridViewTextBoxColumn

@@ -4,6 +4,9 @@ Imports SWF = System.Windows.Forms
 
 Namespace Gizmox.WebGUI.Forms
 
+    Public Delegate Sub FormClosingEventHandler(sender As Object, e As FormClosingEventArgs)
+    Public Delegate Sub DataGridViewCellEventHandler(sender As Object, e As DataGridViewCellEventArgs)
+
     Public Class FormClosingEventArgs
         Inherits SWF.FormClosingEventArgs
         Public Sub New(closeReason As SWF.CloseReason, cancel As Boolean)

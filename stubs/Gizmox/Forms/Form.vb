@@ -13,6 +13,9 @@ Namespace Gizmox.WebGUI.Forms
 
         Private _closing As Boolean
 
+        ''' <summary>Raised while the form closes, with Visual WebGUI's event data (Cancel keeps it open).</summary>
+        Public Shadows Event FormClosing As FormClosingEventHandler
+
         Public Property FormStyle As FormStyle
         Public Property BorderStyle As BorderStyle
 
@@ -44,6 +47,7 @@ Namespace Gizmox.WebGUI.Forms
             Dim args As New FormClosingEventArgs(e.CloseReason, e.Cancel)
             _closing = True
             MyBase.OnFormClosing(args)
+            RaiseEvent FormClosing(Me, args)
             _closing = False
             e.Cancel = args.Cancel
         End Sub

@@ -15,8 +15,10 @@ Namespace Gizmox.WebGUI.Forms
         Private WithEvents _layoutTimer As New SWF.Timer With {.Interval = 100}
         Private _placed As New HashSet(Of SWF.Control)
 
+        ''' <summary>As in Visual WebGUI, the list shows its items as rows under its column headers (View is Details).</summary>
         Public Sub New()
             AllowDrop = True
+            View = SWF.View.Details
         End Sub
 
         Public Property DataMember As String
@@ -76,6 +78,8 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
 
         Private Sub Place(control As SWF.Control, bounds As Rectangle, shown As HashSet(Of SWF.Control))
+            ' The cell gives the control its place: a Dock set for the cell would dock it to the whole list.
+            If control.Dock <> SWF.DockStyle.None Then control.Dock = SWF.DockStyle.None
             If control.Parent IsNot Me Then Controls.Add(control)
             If control.Bounds <> bounds Then control.Bounds = bounds
             shown.Add(control)
@@ -117,13 +121,18 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.ListViewItem
         Implements Component
 
+        ''' <summary>An item made without text: as in Visual WebGUI, its first added subitem is its first cell.</summary>
         Public Sub New()
             MyBase.New()
+            _primeiraCelulaLivre = True
         End Sub
 
         Public Sub New(text As String)
             MyBase.New(text)
         End Sub
+
+        ''' <summary>True until the first subitem of an item made without text is added (it fills the first cell).</summary>
+        Private _primeiraCelulaLivre As Boolean
 
         ''' <summary>Raised on the item an item was dropped on (Visual WebGUI drag and drop).</summary>
         Public Event DragDrop As SWF.DragEventHandler Implements Component.DragDrop
@@ -183,11 +192,21 @@ Namespace Gizmox.WebGUI.Forms
             End Property
 
             Public Function Add(text As String) As SWF.ListViewItem.ListViewSubItem
+                If _owner._primeiraCelulaLivre Then
+                    _owner._primeiraCelulaLivre = False
+                    Items(0).Text = text
+                    Return Items(0)
+                End If
                 Return Items.Add(text)
             End Function
 
             ''' <summary>Adds a cell that holds the control.</summary>
             Public Function Add(control As Control) As SWF.ListViewItem.ListViewSubItem
+                If _owner._primeiraCelulaLivre Then
+                    _owner._primeiraCelulaLivre = False
+                    _owner.CellControls(0) = CType(control, SWF.Control)
+                    Return Items(0)
+                End If
                 Dim subItem = Items.Add("")
                 _owner.CellControls(Items.Count - 1) = CType(control, SWF.Control)
                 Return subItem

@@ -86,6 +86,12 @@ Namespace Gizmox.WebGUI.Hosting
             ' System.Web finds Web.config by appending its name to this path: it must end with a separator.
             AppDomain.CurrentDomain.SetData(".appPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar)
             _current = New DesktopHost(args)
+            ' As ASP.NET does for each request: the culture of the configuration's <globalization>.
+            Dim globalizacao = TryCast(System.Web.Configuration.WebConfigurationManager.GetSection("system.web/globalization"), System.Web.Configuration.GlobalizationSection)
+            If globalizacao IsNot Nothing AndAlso Not String.IsNullOrEmpty(globalizacao.Culture) Then
+                Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(globalizacao.Culture)
+                Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(globalizacao.UICulture)
+            End If
             Return _current
         End Function
 

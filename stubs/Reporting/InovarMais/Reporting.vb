@@ -21,10 +21,10 @@ Namespace InovarMais.Reporting
             Return Excel.Render({r}, mostrarGrelha)
         End Function
 
-        ''' <summary>Adds a report at the end of the book.</summary>
+        ''' <summary>Adds a report at the end of the book (Nothing adds no page).</summary>
         <Extension>
         Public Sub AddPage(book As ReportBook, r As Report)
-            book.Reports.Add(r)
+            If r IsNot Nothing Then book.Reports.Add(r)
         End Sub
 
         ''' <summary>One PDF with the book's reports in order, each starting on a new page.</summary>

@@ -37,10 +37,20 @@ Namespace InovarMais.Core.Web.Extensions.UI
             Dim columns = dg.Columns.Cast(Of SWF.DataGridViewColumn)().Where(Function(c) c.Visible OrElse Not onlyVisible).OrderBy(Function(c) c.DisplayIndex).ToList()
             Dim table As New DataTable()
             For Each c In columns
-                table.Columns.Add(c.HeaderText)
+                ' A header text already taken gets "_" in front (the callers drop such columns).
+                Dim nome = c.HeaderText
+                While table.Columns.Contains(nome)
+                    nome = "_" & nome
+                End While
+                table.Columns.Add(nome)
             Next
             For Each row As SWF.DataGridViewRow In dg.Rows
-                table.Rows.Add(columns.Select(Function(c) If(row.Cells(c.Index).Value, DBNull.Value)).ToArray())
+                ' The cells as text; a tick box gives "true" or "false" (the callers test for "false").
+                table.Rows.Add(columns.Select(Function(c)
+                                                  Dim v = row.Cells(c.Index).Value
+                                                  If TypeOf v Is Boolean Then Return CObj(If(CBool(v), "true", "false"))
+                                                  Return If(v, DBNull.Value)
+                                              End Function).ToArray())
             Next
             Return table
         End Function
