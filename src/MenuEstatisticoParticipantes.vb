@@ -213,7 +213,7 @@ Public Class MenuEstatisticoParticipantes
 		' The choices are saved, and the grid and filters are rebuilt so the filter controls match
 		' the visible columns.
 		e.ChangedColumnsVisibility.ForEach(Sub(x) visibilidadeColunas(x.Name) = x.Visible)
-		vm.SetColumnsVisibility(visibilidadeColunas, Name)
+		vm.SetColumnsVisibility(visibilidadeColunas, "AnaliseParticipantes")
 		Me.PreencheDesign()
 		Me.FillData()
 	End Sub

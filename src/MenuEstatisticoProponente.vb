@@ -148,7 +148,7 @@ Public Class MenuEstatisticoProponente
         ' The whole grid is rebuilt so the filter boxes are recreated and stay in step with the
         ' visible columns.
         e.ChangedColumnsVisibility.ForEach(Sub(x) visibilidadeColunas(x.Name) = x.Visible)
-        vm.SetColumnsVisibility(visibilidadeColunas, Me.Name)
+        vm.SetColumnsVisibility(visibilidadeColunas, "AnaliseProponente")
         PreencheDesign()
         FillData()
     End Sub

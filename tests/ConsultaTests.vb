@@ -344,6 +344,29 @@ Public Class ConsultaTests
 #Region "Self-evaluations (proponents)"
 
     <Fact>
+    Public Sub SelfEvaluationColumnChoiceIsKeptForTheUser()
+        FreshProgramWithUser("consulta", Senha, Perfil.Consulta)
+        Dim museu = NovaAtividade(NovoPlano(), "Visita ao museu", "Visita de estudo", EstadoAtivade.Avaliada, True)
+        museu.Questionario(Grau) = Respostas("Atingidos")
+        AtividadeService.Save(museu)
+        Dim host = Entra("consulta", Perfil.Consulta)
+        Dim menu = Mostra(New MenuAnaliseProponente())
+        menu.Populate()
+        Find(Of Button)(menu, "btnConfigurarColunas").PerformClick()
+        Dim picker = host.OpenForms.Last(Function(f) f.Controls.Find("lstColunas", True).Any())
+        Dim lista = Find(Of System.Windows.Forms.CheckedListBox)(picker, "lstColunas")
+        Dim coluna = CStr(lista.Items(0))
+        lista.SetItemChecked(0, False)
+        Find(Of Button)(picker, "btnOK").PerformClick()
+
+        ' The choice is read back under the key it was saved with.
+        menu = Mostra(New MenuAnaliseProponente())
+        menu.Populate()
+        Dim dg = Find(Of DataGridView)(menu, "DG")
+        Assert.False(dg.Columns.Cast(Of System.Windows.Forms.DataGridViewColumn)().Single(Function(c) c.HeaderText = coluna).Visible)
+    End Sub
+
+    <Fact>
     Public Sub ConsultaAnalysesFiltersExportsAndPrintsTheSelfEvaluations()
         FreshProgramWithUser("consulta", Senha, Perfil.Consulta)
         Dim plano = NovoPlano()
