@@ -119,6 +119,10 @@ Public Class WebApiFixture
     Public Sub Dispose() Implements IDisposable.Dispose
         Script("web-stop.sh")
         Membership.Provider.GetType().GetField("store", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(Membership.Provider, storeDoTeste)
+        ' Back to the test configuration's connection strings.
+        For Each bd As BdItem In [Enum].GetValues(GetType(BdItem))
+            SQL.SetConnectionString(bd, Nothing)
+        Next
         PAAServices.Utilizadores.UserNameCache.ClearHashUtilizadores()
         StartProgram()
     End Sub
