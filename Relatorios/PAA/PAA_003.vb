@@ -145,36 +145,13 @@ Namespace PAA
 
     End Class
 
-    ''' <summary>A vertical bar chart of the planned activities of each school year.</summary>
+    ''' <summary>A vertical bar chart of the planned activities of each school year: the same data as the bars.</summary>
     Public Class PAA_003Graficos_PeriodosHomologosBarrasVerticais
-        Inherits Report
-
-        Private f As Formula
+        Inherits PAA_003Graficos_PeriodosHomologosBarras
 
         Public Sub New(Optional paisagem As Boolean = False)
-            Landscape = paisagem
+            MyBase.New(paisagem)
         End Sub
-
-        Public Class Formula
-            Public Property Titulo As String
-            Public Property Observacoes As String
-            Public Property graficoAtividadesPrevistas As New List(Of Dados)
-        End Class
-
-        Public Class Dados
-            Inherits DadosGrafico
-        End Class
-
-        Public Sub SetFormula(formula As Formula)
-            f = formula
-        End Sub
-
-        Public Overrides Function Linhas() As List(Of String())
-            Dim l As New List(Of String())
-            Serie(l, f.Titulo, f.graficoAtividadesPrevistas)
-            l.Add({f.Observacoes})
-            Return l
-        End Function
 
     End Class
 
