@@ -1,13 +1,21 @@
 Namespace Atividades
 
-    ''' <summary>Evaluations of activities by their dinamizadores.</summary>
-    Public Class AvaliacaoDinamizadorService
+    ''' <summary>The evaluations of one table (with their answers under one origin): loaded and saved alike for both kinds.</summary>
+    Friend Class AvaliacoesBd(Of T As {Avaliacao, New})
 
-        Private Shared Function Carrega(condicao As String, ParamArray ps() As SqlParameter) As List(Of AvaliacaoDinamizador)
-            Dim lista = (From r As DataRow In Consulta("SELECT * FROM AvaliacaoDinamizador WHERE " & condicao & " ORDER BY Id", ps).Rows
-                         Select New AvaliacaoDinamizador With {.Id = Int(r, "Id"), .IdAtividade = Int(r, "IdAtividade"), .IdUtilizador = Int(r, "IdUtilizador"),
-                                                               .IdQuestionario = Str(r, "IdQuestionario"), .AnoLetivo = Int(r, "AnoLetivo")}).ToList()
-            Dim respostas = LeRespostas(OrigemResposta.AvaliacaoDinamizador, lista.Select(Function(a) a.Id))
+        Private ReadOnly tabela As String
+        Private ReadOnly origem As OrigemResposta
+
+        Public Sub New(tabela As String, origem As OrigemResposta)
+            Me.tabela = tabela
+            Me.origem = origem
+        End Sub
+
+        Public Function Carrega(condicao As String, ParamArray ps() As SqlParameter) As List(Of T)
+            Dim lista = (From r As DataRow In Consulta("SELECT * FROM " & tabela & " WHERE " & condicao & " ORDER BY Id", ps).Rows
+                         Select New T With {.Id = Int(r, "Id"), .IdAtividade = Int(r, "IdAtividade"), .IdUtilizador = Int(r, "IdUtilizador"),
+                                            .IdQuestionario = Str(r, "IdQuestionario"), .AnoLetivo = Int(r, "AnoLetivo")}).ToList()
+            Dim respostas = LeRespostas(origem, lista.Select(Function(a) a.Id))
             For Each a In lista
                 If respostas.ContainsKey(a.Id) Then a.Respostas = respostas(a.Id)
             Next
@@ -15,30 +23,46 @@ Namespace Atividades
         End Function
 
         ''' <summary>The user's evaluation of the activity, or a new one.</summary>
-        Public Shared Function [Get](idUtilizador As Integer, idAtividade As Integer) As AvaliacaoDinamizador
+        Public Function [Get](idUtilizador As Integer, idAtividade As Integer) As T
             Return If(Carrega("IdUtilizador = @u AND IdAtividade = @a", Par("@u", idUtilizador), Par("@a", idAtividade)).FirstOrDefault(),
-                      New AvaliacaoDinamizador With {.IdUtilizador = idUtilizador, .IdAtividade = idAtividade})
+                      New T With {.IdUtilizador = idUtilizador, .IdAtividade = idAtividade})
+        End Function
+
+        Public Function Save(a As T) As T
+            If a.Id = 0 Then
+                a.Id = Insere("INSERT INTO " & tabela & " (IdAtividade, IdUtilizador, IdQuestionario, AnoLetivo, Data) VALUES (@a, @u, @q, @ano, @agora)",
+                              Par("@a", a.IdAtividade), Par("@u", a.IdUtilizador), Par("@q", If(a.IdQuestionario, "")), Par("@ano", a.AnoLetivo), Par("@agora", Now))
+            Else
+                Executa("UPDATE " & tabela & " SET IdQuestionario = @q, AnoLetivo = @ano, Data = @agora WHERE Id = @id",
+                        Par("@q", If(a.IdQuestionario, "")), Par("@ano", a.AnoLetivo), Par("@agora", Now), Par("@id", a.Id))
+            End If
+            GravaRespostas(origem, a.Id, a.Respostas)
+            Return a
+        End Function
+
+    End Class
+
+    ''' <summary>Evaluations of activities by their dinamizadores.</summary>
+    Public Class AvaliacaoDinamizadorService
+
+        Private Shared ReadOnly Bd As New AvaliacoesBd(Of AvaliacaoDinamizador)("AvaliacaoDinamizador", OrigemResposta.AvaliacaoDinamizador)
+
+        ''' <summary>The user's evaluation of the activity, or a new one.</summary>
+        Public Shared Function [Get](idUtilizador As Integer, idAtividade As Integer) As AvaliacaoDinamizador
+            Return Bd.Get(idUtilizador, idAtividade)
         End Function
 
         ''' <summary>The evaluations the user has made.</summary>
         Public Shared Function [Get](idUtilizador As Integer) As List(Of AvaliacaoDinamizador)
-            Return Carrega("IdUtilizador = @u", Par("@u", idUtilizador))
+            Return Bd.Carrega("IdUtilizador = @u", Par("@u", idUtilizador))
         End Function
 
         Public Shared Function GetAvaliacoesDaAtividade(idAtividade As Integer) As List(Of AvaliacaoDinamizador)
-            Return Carrega("IdAtividade = @a", Par("@a", idAtividade))
+            Return Bd.Carrega("IdAtividade = @a", Par("@a", idAtividade))
         End Function
 
         Public Shared Function Save(a As AvaliacaoDinamizador) As AvaliacaoDinamizador
-            If a.Id = 0 Then
-                a.Id = Insere("INSERT INTO AvaliacaoDinamizador (IdAtividade, IdUtilizador, IdQuestionario, AnoLetivo, Data) VALUES (@a, @u, @q, @ano, @agora)",
-                              Par("@a", a.IdAtividade), Par("@u", a.IdUtilizador), Par("@q", If(a.IdQuestionario, "")), Par("@ano", a.AnoLetivo), Par("@agora", Now))
-            Else
-                Executa("UPDATE AvaliacaoDinamizador SET IdQuestionario = @q, AnoLetivo = @ano, Data = @agora WHERE Id = @id",
-                        Par("@q", If(a.IdQuestionario, "")), Par("@ano", a.AnoLetivo), Par("@agora", Now), Par("@id", a.Id))
-            End If
-            GravaRespostas(OrigemResposta.AvaliacaoDinamizador, a.Id, a.Respostas)
-            Return a
+            Return Bd.Save(a)
         End Function
 
     End Class
@@ -46,42 +70,24 @@ Namespace Atividades
     ''' <summary>Evaluations of activities by participants who are not students.</summary>
     Public Class AvaliacaoParticipanteNaoAlunoService
 
-        Private Shared Function Carrega(condicao As String, ParamArray ps() As SqlParameter) As List(Of AvaliacaoParticipanteNaoAluno)
-            Dim lista = (From r As DataRow In Consulta("SELECT * FROM AvaliacaoParticipanteNaoAluno WHERE " & condicao & " ORDER BY Id", ps).Rows
-                         Select New AvaliacaoParticipanteNaoAluno With {.Id = Int(r, "Id"), .IdAtividade = Int(r, "IdAtividade"), .IdUtilizador = Int(r, "IdUtilizador"),
-                                                                        .IdQuestionario = Str(r, "IdQuestionario"), .AnoLetivo = Int(r, "AnoLetivo")}).ToList()
-            Dim respostas = LeRespostas(OrigemResposta.AvaliacaoNaoAluno, lista.Select(Function(a) a.Id))
-            For Each a In lista
-                If respostas.ContainsKey(a.Id) Then a.Respostas = respostas(a.Id)
-            Next
-            Return lista
-        End Function
+        Private Shared ReadOnly Bd As New AvaliacoesBd(Of AvaliacaoParticipanteNaoAluno)("AvaliacaoParticipanteNaoAluno", OrigemResposta.AvaliacaoNaoAluno)
 
         ''' <summary>The user's evaluation of the activity, or a new one.</summary>
         Public Shared Function [Get](idUtilizador As Integer, idAtividade As Integer) As AvaliacaoParticipanteNaoAluno
-            Return If(Carrega("IdUtilizador = @u AND IdAtividade = @a", Par("@u", idUtilizador), Par("@a", idAtividade)).FirstOrDefault(),
-                      New AvaliacaoParticipanteNaoAluno With {.IdUtilizador = idUtilizador, .IdAtividade = idAtividade})
+            Return Bd.Get(idUtilizador, idAtividade)
         End Function
 
         Public Shared Function GetAvaliacoesDaAtividade(idAtividade As Integer) As List(Of AvaliacaoParticipanteNaoAluno)
-            Return Carrega("IdAtividade = @a", Par("@a", idAtividade))
+            Return Bd.Carrega("IdAtividade = @a", Par("@a", idAtividade))
         End Function
 
         Friend Shared Function GetAvaliacoesDasAtividades(ids As IEnumerable(Of Integer)) As List(Of AvaliacaoParticipanteNaoAluno)
             Dim ps As New List(Of SqlParameter)
-            Return Carrega("IdAtividade IN (" & ListaParametros("a", ids.Cast(Of Object), ps) & ")", ps.ToArray())
+            Return Bd.Carrega("IdAtividade IN (" & ListaParametros("a", ids.Cast(Of Object), ps) & ")", ps.ToArray())
         End Function
 
         Public Shared Function Save(a As AvaliacaoParticipanteNaoAluno) As AvaliacaoParticipanteNaoAluno
-            If a.Id = 0 Then
-                a.Id = Insere("INSERT INTO AvaliacaoParticipanteNaoAluno (IdAtividade, IdUtilizador, IdQuestionario, AnoLetivo, Data) VALUES (@a, @u, @q, @ano, @agora)",
-                              Par("@a", a.IdAtividade), Par("@u", a.IdUtilizador), Par("@q", If(a.IdQuestionario, "")), Par("@ano", a.AnoLetivo), Par("@agora", Now))
-            Else
-                Executa("UPDATE AvaliacaoParticipanteNaoAluno SET IdQuestionario = @q, AnoLetivo = @ano, Data = @agora WHERE Id = @id",
-                        Par("@q", If(a.IdQuestionario, "")), Par("@ano", a.AnoLetivo), Par("@agora", Now), Par("@id", a.Id))
-            End If
-            GravaRespostas(OrigemResposta.AvaliacaoNaoAluno, a.Id, a.Respostas)
-            Return a
+            Return Bd.Save(a)
         End Function
 
     End Class

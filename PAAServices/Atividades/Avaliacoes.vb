@@ -2,9 +2,9 @@ Imports PAAServices.Questionarios
 
 Namespace Atividades
 
-    ''' <summary>Evaluation of an activity by one of its dinamizadores (AutoAvaliacao questionnaire).</summary>
+    ''' <summary>A user's answers to an evaluation questionnaire of an activity.</summary>
     <Serializable>
-    Public Class AvaliacaoDinamizador
+    Public MustInherit Class Avaliacao
         Public Property Id As Integer
         Public Property IdUtilizador As Integer
         Public Property IdAtividade As Integer
@@ -17,19 +17,16 @@ Namespace Atividades
         End Function
     End Class
 
+    ''' <summary>Evaluation of an activity by one of its dinamizadores (AutoAvaliacao questionnaire).</summary>
+    <Serializable>
+    Public Class AvaliacaoDinamizador
+        Inherits Avaliacao
+    End Class
+
     ''' <summary>Answers of a participant who is not a student (HeteroAvaliacaoNaoAlunos questionnaire).</summary>
     <Serializable>
     Public Class AvaliacaoParticipanteNaoAluno
-        Public Property Id As Integer
-        Public Property IdUtilizador As Integer
-        Public Property IdAtividade As Integer
-        Public Property IdQuestionario As String = ""
-        Public Property AnoLetivo As Integer
-        Public Property Respostas As New Dictionary(Of String, List(Of PerguntaComRespostas.Resposta))
-
-        Public Function IsNew() As Boolean
-            Return Id = 0
-        End Function
+        Inherits Avaliacao
     End Class
 
     ''' <summary>A student's answers (HeteroAvaliacao questionnaire) for an activity; Processo is the student number.</summary>
