@@ -42,6 +42,17 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub TheFifthAccountLogsInWithItsOwnProfileOnly()
+        FreshProgramWithUser("gestora", "Segredo#1", Perfil.Gestor)
+        For Each nome In {"ana", "rui", "eva"}
+            CreateUser(nome, "Segredo#1", Perfil.Proponente)
+        Next
+        CreateUser("consulta", "Segredo#1", Perfil.Consulta)
+        Login("consulta", "Segredo#1")
+        Assert.Equal({Perfil.Consulta.ID}, UserSession.Get().Perfis.Select(Function(p) p.ID))
+    End Sub
+
+    <Fact>
     Public Sub ExpiredDemoLicenceDisablesTheLogin()
         FreshProgramWithUser("gestora", "Segredo#1", Perfil.Gestor)
         Dim versao = GetType(NewLogin).Assembly.GetName().Version.Major

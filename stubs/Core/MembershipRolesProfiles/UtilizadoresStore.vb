@@ -7,12 +7,15 @@ Imports MySqlConnector
 Namespace MembershipRolesProfiles
 
     ''' <summary>
-    ''' The user table: one row per user and application; Id (auto increment) is the ProviderUserKey.
+    ''' The user table: one row per user and application; Id (numbered after the ids kept for the supplier) is the ProviderUserKey.
     ''' Passwords are kept as PBKDF2 hashes with a salt of their own (PasswordFormat Hashed), or as given (Clear).
     ''' </summary>
     Friend Class UtilizadoresStore
 
         Private Shared ReadOnly Criadas As New HashSet(Of String)
+
+        ''' <summary>The last id that the program keeps for the supplier's own users.</summary>
+        Private Const IdReservado As Integer = 5
 
         Private ReadOnly connectionString As String
 
@@ -54,12 +57,11 @@ Namespace MembershipRolesProfiles
         ''' <summary>Adds a user and returns its id.</summary>
         Public Function Inserir(app As String, userName As String, email As String, password As String, formato As MembershipPasswordFormat, isApproved As Boolean) As Integer
             Dim sal = NovoSal()
-            Using cn = Abrir(), cmd = Comando(cn, "INSERT INTO MembershipUtilizador (ApplicationName, UserName, Email, Password, PasswordSalt, PasswordFormat, IsApproved, CreationDate, LastLoginDate, LastPasswordChangedDate) " &
-                                               "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, NOW(), NOW(), NOW())",
-                                               {app, userName, email, Codificar(password, sal, formato), sal, CInt(formato), isApproved})
-                cmd.ExecuteNonQuery()
-                Return CInt(cmd.LastInsertedId)
-            End Using
+            ' The ids up to IdReservado are the program's own (the supplier's supervisor is 5): a school's users come after them.
+            Executar("INSERT INTO MembershipUtilizador (Id, ApplicationName, UserName, Email, Password, PasswordSalt, PasswordFormat, IsApproved, CreationDate, LastLoginDate, LastPasswordChangedDate) " &
+                     "SELECT GREATEST(COALESCE(MAX(Id), 0), @p7) + 1, @p0, @p1, @p2, @p3, @p4, @p5, @p6, NOW(), NOW(), NOW() FROM MembershipUtilizador",
+                     app, userName, email, Codificar(password, sal, formato), sal, CInt(formato), isApproved, IdReservado)
+            Return CInt(Consultar("SELECT Id FROM MembershipUtilizador WHERE ApplicationName = @p0 AND UserName = @p1", app, userName).Rows(0)(0))
         End Function
 
         ''' <summary>True when the password is the user's (the user must exist and be approved).</summary>
