@@ -47,6 +47,7 @@ Public Class JCriarEditarUtilizador
         'Se for LDAP não há possibilidade de editar mais nada
         If CanEditCredentials() Then
             Me.txtPassword.Text = PasswordMask
+            Me.txtPassword1.Text = PasswordMask
         Else
             txtPassword.Enabled = False
             txtPassword1.Enabled = False
