@@ -107,7 +107,7 @@ Public Class MenuEstatisticoParticipantesVM
                         ' A single answer equal to any selected value is enough. Activities with
                         ' no answers to this question get an empty list and never match.
                         If respostas.Select(Function(x) x.ValorText).Intersect(qFil.Value).Any() Then
-                            dadosFiltrados.Add(dado.Key, dado.Value)
+                            dadosFiltrados(dado.Key) = dado.Value
                         End If
 
                     Next
@@ -119,7 +119,7 @@ Public Class MenuEstatisticoParticipantesVM
                         ' The count is Alunos plus NaoAlunos and must match exactly, so 12 + 3
                         ' matches "15". Non-numeric text fails the CType conversion.
                         For Each dado In lDados.Where(Function(x) x.Value.Alunos.Count + x.Value.NaoAlunos.Count = CType(qFil.Value.First(), Integer))
-                            dadosFiltrados.Add(dado.Key, dado.Value)
+                            dadosFiltrados(dado.Key) = dado.Value
                         Next
                     Else
                         'para os textos podia ser um filtro semelhante ao da area do utilizador criador dos pedidos
@@ -133,7 +133,7 @@ Public Class MenuEstatisticoParticipantesVM
                             If respostas.
                                     Select(Function(x) x.ValorText).
                                     Where(Function(f) f.ToLower().StripAccents().Contains(qFil.Value.First.ToLower().StripAccents())).Any Then
-                                dadosFiltrados.Add(dado.Key, dado.Value)
+                                dadosFiltrados(dado.Key) = dado.Value
                             End If
 
                         Next
