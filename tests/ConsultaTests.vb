@@ -439,11 +439,17 @@ Public Class ConsultaTests
         Dim resumo = Todos(Of Label)(Todos(Of MenuCaracterizacao)(menu).Single()).Select(Function(l) l.Text).ToList()
         Assert.Single(resumo, Function(t) t = "» Mais tempo no museu")
         Assert.Contains("A atividade cumpriu os objetivos propostos", resumo)
+        ' The students' rating questions are counted and averaged.
+        Assert.Contains("Média 5", resumo)
 
         ' A combo filter narrows the rows and the data behind the summary and charts.
         Find(Of ComboBox)(menu, Proposta.CategoriaModalidade).SelectedValue = "Exposição"
         Assert.Equal({"Feira do livro"}, Valores(dg, Designacao))
         Assert.Equal({"Feira do livro"}, UserSession.Get().listaAtividadesParticipantesParaGraficos.Keys.Select(Function(a) a.Nome()))
+        ' A second filter that matches the same activity lists it once.
+        Find(Of ComboBox)(menu, AnalysisEstado).SelectedValue = "Avaliada"
+        Assert.Single(Valores(dg, Designacao), "Feira do livro")
+        Find(Of ComboBox)(menu, AnalysisEstado).SelectedValue = ""
         Find(Of ComboBox)(menu, Proposta.CategoriaModalidade).SelectedValue = ""
 
         ' Exported: the ticked activities, then the students' and the others' answers.
@@ -455,6 +461,8 @@ Public Class ConsultaTests
         Assert.Equal(2, atividades.Count)
         Assert.Equal("Visita ao museu", atividades(1)(Array.IndexOf(atividades(0), "Designação da atividade")))
         Assert.Contains(Folha(caminho, "Avaliação outros"), Function(l) l.Contains("» Mais tempo no museu"))
+        ' A single-choice question: each option with its count.
+        Assert.Contains(Folha(caminho, "Avaliação outros"), Function(l) l.Take(2).SequenceEqual({"Sim", "1"}))
         Assert.NotEmpty(Folha(caminho, "Avaliação alunos"))
 
         ' The participants' charts.

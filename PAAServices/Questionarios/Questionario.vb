@@ -23,22 +23,22 @@ Namespace Questionarios
         <Description("Escolha única")> UmaEscolha = 1
         <Description("Escolha única")> SeleccaoUnica = 1
         <Description("Escolha única")> VariasOpcoes = 1
+        <Description("Escolha única")> EscolhaOpcoes = 1
 
         <Description("Escolha múltipla")> Escolha_multipla = 2
         <Description("Escolha múltipla")> MultiplaEscolha = 2
-        <Description("Escolha múltipla")> EscolhaOpcoes = 2
         <Description("Escolha múltipla")> SeleccaoMultipla = 2
         <Description("Escolha múltipla")> MultiplasOpcoes = 2
 
         <Description("Numérico")> Inteiro = 3
         <Description("Numérico")> Numero = 3
-        <Description("Numérico")> Numerico = 3
-        <Description("Numérico")> RespostaNumerica = 3
         <Description("Numérico")> Int = 3
 
         <Description("Data")> Data = 4
 
         <Description("Semáforo")> Semaforo = 5
+        <Description("Semáforo")> Numerico = 5
+        <Description("Semáforo")> RespostaNumerica = 5
 
         <Description("Não aplicável")> NaoAplicavel = 6
     End Enum
