@@ -195,8 +195,17 @@ Public Class ConfiguracoesTests
         Dim menu = Abrir(Of MenuUtilizadores)(host)
         Dim dg = Find(Of G.DataGridView)(menu, "DG")
 
+        ' Only the e-mail changed: the password stays.
         Evento(dg, "OnCellClick", dg.Columns("dgtEdit").Index, Linha(dg, "dgtUtilizador", "ana").Index)
         Dim j = Aberto(Of JCriarEditarUtilizador)(host)
+        Find(Of G.TextBox)(j, "txtEmail").Text = "ana.s@escola.pt"
+        Clicar(j, "btGravar")
+        host.DoEvents()
+        Assert.Equal("ana.s@escola.pt", Membership.GetUser("ana").Email)
+        Assert.True(Membership.ValidateUser("ana", "Segredo#1"))
+
+        Evento(dg, "OnCellClick", dg.Columns("dgtEdit").Index, Linha(dg, "dgtUtilizador", "ana").Index)
+        j = Aberto(Of JCriarEditarUtilizador)(host)
         Assert.Equal("ana", Find(Of G.TextBox)(j, "txtLogin").Text)
         Find(Of G.TextBox)(j, "txtLogin").Text = "ana.sousa"
         Find(Of G.TextBox)(j, "txtPassword").Text = "Nova#123"
@@ -307,6 +316,37 @@ Public Class ConfiguracoesTests
         Evento(dg, "OnCellClick", dg.Columns("dgtApagar").Index, Linha(dg, "dgtTurma", "B").Index)
         ResponderSim(host)
         Assert.Equal({"A"}, PAAServices.Turmas.TurmaService.Get(AnoLetivo).Select(Function(t) t.Nome).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ClassesAndStudentsAreSynchronisedFromTheStudentsDatabase()
+        Dim host As DesktopHost = Nothing
+        FreshProgramWithUser("gestora", "Segredo#1", Perfil.Gestor)
+        PAAServices.Escolas.EscolaService.Save(New PAAServices.Escolas.Escola With {.Nome = "Escola Sede", .Sigla = "ES"})
+        Dim nivel = PAAServices.Anos.Level.All.First()
+        ' The other app's students database (here beside the program's tables), configured as PAAAlunos.
+        SQL.X(BdItem.Basico, "CREATE TABLE M_Turma (Id INT, Nome VARCHAR(50), Ano INT, AnoLetivo INT)")
+        SQL.X(BdItem.Basico, "CREATE TABLE M_AlunoTurma (IdTurma INT, Processo VARCHAR(20), Nome VARCHAR(100))")
+        SQL.X(BdItem.Basico, "INSERT INTO M_Turma VALUES (7, 'C', @nivel, @ano)", New SqlClient.SqlParameter("@nivel", nivel.ID), New SqlClient.SqlParameter("@ano", AnoLetivo))
+        SQL.X(BdItem.Basico, "INSERT INTO M_AlunoTurma VALUES (7, '301', 'Eva Aluna')")
+        SQL.X(BdItem.Basico, "CREATE TABLE M_Periodo (AnoLetivo INT, Designacao VARCHAR(50), Inicio DATETIME, Fim DATETIME)")
+        SQL.X(BdItem.Basico, "INSERT INTO M_Periodo VALUES (@ano, '1.º Período', '2024-09-12', '2024-12-17')", New SqlClient.SqlParameter("@ano", AnoLetivo))
+        SQL.SetConnectionString(BdItem.PAAAlunos, SQL.GetConnectionString(BdItem.Basico))
+        Try
+            StartProgram()
+            host = Login("gestora", "Segredo#1")
+            Dim menu = Abrir(Of MenuUniversoEscolar)(host)
+            Assert.True(Find(Of G.Button)(menu, "btSinc").Visible)
+            Clicar(menu, "btSinc")
+            Dim turma = PAAServices.Turmas.TurmaService.Get(AnoLetivo).Single()
+            Assert.Equal("C", turma.Nome)
+            Assert.Equal({"301 Eva Aluna"}, turma.Alunos.Select(Function(a) a.Processo & " " & a.Nome).ToArray())
+            Linha(Find(Of G.DataGridView)(menu, "DG"), "dgtTurma", "C")
+            Assert.Contains(PAAServices.Momentos.MomentosService.Get(AnoLetivo), Function(m) m.Designacao = "1.º Período")
+        Finally
+            SQL.SetConnectionString(BdItem.PAAAlunos, Nothing)
+            StartProgram()
+        End Try
     End Sub
 
     <Fact>

@@ -15,6 +15,10 @@ Namespace InovarMais.Core
 
         Private Shared ReadOnly ConnectionStrings As New Concurrent.ConcurrentDictionary(Of BdItem, String)
 
+        ''' <summary>SQL Server's "SELECT TOP(n) …", which MariaDB runs as "SELECT … LIMIT n".</summary>
+        Private Shared ReadOnly SelectTop As New Text.RegularExpressions.Regex("^\s*SELECT\s+TOP\s*\(\s*(\d+)\s*\)\s+(.*?)\s*;?\s*$",
+            Text.RegularExpressions.RegexOptions.IgnoreCase Or Text.RegularExpressions.RegexOptions.Singleline)
+
         Public Shared Sub SetConnectionString(db As BdItem, connectionString As String)
             If String.IsNullOrEmpty(connectionString) Then
                 Dim removed As String = Nothing
@@ -70,6 +74,8 @@ Namespace InovarMais.Core
         End Function
 
         Private Shared Function Command(cn As MySqlConnection, sql As String, p() As SqlParameter) As MySqlCommand
+            Dim top = SelectTop.Match(sql)
+            If top.Success Then sql = "SELECT " & top.Groups(2).Value & " LIMIT " & top.Groups(1).Value
             Dim cmd As New MySqlCommand(sql, cn)
             If p IsNot Nothing Then
                 For Each param In p
