@@ -79,6 +79,15 @@ Namespace Gizmox.WebGUI.Forms
 
     Partial Public Class FlowLayoutPanel
         Inherits SWF.FlowLayoutPanel
+
+        ''' <summary>As Visual WebGUI places a flow's items: an item docked Fill keeps its own size and takes no margin.</summary>
+        Protected Overrides Sub OnControlAdded(e As SWF.ControlEventArgs)
+            If e.Control.Dock = SWF.DockStyle.Fill Then
+                e.Control.Dock = SWF.DockStyle.None
+                e.Control.Margin = SWF.Padding.Empty
+            End If
+            MyBase.OnControlAdded(e)
+        End Sub
     End Class
 
     Partial Public Class TableLayoutPanel

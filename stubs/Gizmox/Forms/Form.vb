@@ -19,6 +19,34 @@ Namespace Gizmox.WebGUI.Forms
         Public Property FormStyle As FormStyle
         Public Property BorderStyle As BorderStyle
 
+        ''' <summary>As in Visual WebGUI, a form's Size, Width and Height are those of its content (the window's frame comes on top).</summary>
+        Public Shadows Property Size As Drawing.Size
+            Get
+                Return ClientSize
+            End Get
+            Set(value As Drawing.Size)
+                ClientSize = value
+            End Set
+        End Property
+
+        Public Shadows Property Width As Integer
+            Get
+                Return ClientSize.Width
+            End Get
+            Set(value As Integer)
+                ClientSize = New Drawing.Size(value, ClientSize.Height)
+            End Set
+        End Property
+
+        Public Shadows Property Height As Integer
+            Get
+                Return ClientSize.Height
+            End Get
+            Set(value As Integer)
+                ClientSize = New Drawing.Size(ClientSize.Width, value)
+            End Set
+        End Property
+
         Public ReadOnly Property Session As DesktopSession
             Get
                 Return DesktopHost.Current.Session
@@ -71,6 +99,25 @@ Namespace Gizmox.WebGUI.Forms
         Protected Overrides Sub OnLoad(e As EventArgs)
             DesktopHost.OnControlLoading(Me)
             MyBase.OnLoad(e)
+        End Sub
+
+        Private _placing As Boolean
+
+        ''' <summary>
+        ''' As the designers place them (Menus: the menu row at the top, the submenus under it), a flow panel
+        ''' docked Bottom lies above the flow panel docked Top beside it, and the two do not overlap.
+        ''' </summary>
+        Protected Overrides Sub OnLayout(e As SWF.LayoutEventArgs)
+            If _placing Then Return
+            MyBase.OnLayout(e)
+            Dim flows = Controls.OfType(Of FlowLayoutPanel)().ToList()
+            Dim fundo = flows.Find(Function(f) f.Dock = SWF.DockStyle.Bottom)
+            Dim topo = flows.Find(Function(f) f.Dock = SWF.DockStyle.Top)
+            If fundo Is Nothing OrElse topo Is Nothing Then Return
+            _placing = True
+            fundo.Top = DisplayRectangle.Top
+            topo.Top = fundo.Bottom
+            _placing = False
         End Sub
 
     End Class
