@@ -212,7 +212,7 @@ Namespace Gizmox.WebGUI.Forms
         End Property
     End Class
 
-    ''' <summary>An image cell whose value may also be a ResourceHandle.</summary>
+    ''' <summary>An image cell whose value may also be a ResourceHandle; a cell with no image draws nothing.</summary>
     Public Class DataGridViewImageCell
         Inherits SWF.DataGridViewImageCell
 
@@ -220,8 +220,19 @@ Namespace Gizmox.WebGUI.Forms
                                                        valueTypeConverter As System.ComponentModel.TypeConverter, formattedValueTypeConverter As System.ComponentModel.TypeConverter,
                                                        context As SWF.DataGridViewDataErrorContexts) As Object
             Dim handle = TryCast(value, Common.Resources.ResourceHandle)
-            Return If(handle IsNot Nothing, handle.ToImage(), MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context))
+            If handle IsNot Nothing Then Return handle.ToImage()
+            If value Is Nothing OrElse TypeOf value Is DBNull Then Return If(TryCast(cellStyle.NullValue, Image), Nenhuma)
+            Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
         End Function
+
+        Private Shared ReadOnly Nenhuma As New Bitmap(1, 1)
+
+        ''' <summary>A new row's cell holds no image (Mono's holds its missing-image mark).</summary>
+        Public Overrides ReadOnly Property DefaultNewRowValue As Object
+            Get
+                Return Nothing
+            End Get
+        End Property
     End Class
 
     Public Class DataGridViewComboBoxColumn
