@@ -233,14 +233,37 @@ Public Class PropostasTests
         Clica(menu, "btnAdicionar")
         Dim form = Aberto(Of JPreencherQuestionario)(host)
         Find(Of G.TextBox)(Pergunta(Of StringTextBox)(form, Designacao), "txtValor").Text = "Visita ao museu"
+        ' The first two options of Público-alvo ticked: their answers keep the options' texts.
+        Dim publico = Find(Of G.ListView)(Pergunta(Of ListCheckBoxs)(form, Proposta.PublicoAlvo), "cbxlDados")
+        publico.Items(0).Checked = True
+        publico.Items(1).Checked = True
         Clica(form, "btnGuardar")
         host.DoEvents()
 
         Dim guardadas = AtividadeService.Get(plano.Id)
         Assert.Single(guardadas)
         Assert.Equal("Visita ao museu", guardadas(0).Nome())
+        Assert.Equal({"Alunos", "Pessoal docente"}, guardadas(0).Questionario(Proposta.PublicoAlvo).Select(Function(r) r.ValorText))
         Assert.Equal(EstadoAtivade.Nova, guardadas(0).EstadoAtivade)
         Assert.Equal(1, Grelha(menu).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TickingATeamTicksItsMembersAsDinamizadores()
+        Prepara()
+        PAAServices.Equipas.EquipasService.Save(New PAAServices.Equipas.Equipa With {.AnoLetivo = Ano, .Nome = "Equipa de Ciências", .Ativo = True,
+                                                                                      .lUtilizadores = {idValidador, idGestor}.ToList()})
+        ' The dinamizadores offered are the users with a name and a profile.
+        UtilizadorService.InsertUserName("Vera Validadora", idValidador, "gestora")
+        UtilizadorService.InsertUserName("Graça Gestora", idGestor, "gestora")
+        UserNameCache.ClearHashUtilizadores()
+        Dim host = Entra("proponente", Perfil.Proponente)
+        Clica(AbreMenu(host), "btnAdicionar")
+        Dim form = Aberto(Of JPreencherQuestionario)(host)
+
+        Find(Of G.ListView)(Pergunta(Of ListCheckBoxsWithSearch)(form, Proposta.Equipas), "cbxlDados").Items(0).Checked = True
+        Dim dinamizadores = Pergunta(Of ListCheckBoxsWithSearch)(form, Proposta.Dinamizadores).Reposta().Respostas
+        Assert.Equal({idValidador, idGestor}.OrderBy(Function(i) i), dinamizadores.Select(Function(r) CInt(r.ID)).OrderBy(Function(i) i))
     End Sub
 
     <Fact>

@@ -42,10 +42,18 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
+        ''' <summary>
+        ''' As in Visual WebGUI, ItemCheck comes once the item's state has changed (WinForms raises it before
+        ''' the change, then ItemChecked after it): it is raised here from ItemChecked.
+        ''' </summary>
         Protected Overrides Sub OnItemCheck(e As SWF.ItemCheckEventArgs)
-            Dim g As New ItemCheckEventArgs(e.Index, e.NewValue, e.CurrentValue)
-            MyBase.OnItemCheck(g)
-            e.NewValue = g.NewValue
+            If TypeOf e Is ItemCheckEventArgs Then MyBase.OnItemCheck(e)
+        End Sub
+
+        Protected Overrides Sub OnItemChecked(e As SWF.ItemCheckedEventArgs)
+            MyBase.OnItemChecked(e)
+            Dim estado = If(e.Item.Checked, SWF.CheckState.Checked, SWF.CheckState.Unchecked)
+            OnItemCheck(New ItemCheckEventArgs(e.Item.Index, estado, If(e.Item.Checked, SWF.CheckState.Unchecked, SWF.CheckState.Checked)))
         End Sub
 
         Protected Overrides Sub OnHandleCreated(e As EventArgs)
@@ -60,10 +68,22 @@ Namespace Gizmox.WebGUI.Forms
 
         ''' <summary>Places the controls of the cells over their cells, and each item's panel under its row.</summary>
         Private Sub PlaceItemControls() Handles _layoutTimer.Tick
+            ' The rows are as high as the controls in their cells (Mono's rows are as high as the small images).
+            Dim altura = Items.OfType(Of ListViewItem)().SelectMany(Function(i) i.CellControls.Values).
+                Select(Function(c) If(TypeOf c Is SWF.Label, c.PreferredSize.Height, c.Height)).DefaultIfEmpty(0).Max()
+            If altura > Font.Height AndAlso (SmallImageList Is Nothing OrElse SmallImageList.ImageSize.Height < altura) Then
+                SmallImageList = New SWF.ImageList With {.ImageSize = New Size(1, Math.Min(altura, 256))}
+            End If
             Dim shown As New HashSet(Of SWF.Control)
             For Each item As ListViewItem In Items.OfType(Of ListViewItem)()
-                For Each cell In item.CellControls
-                    If cell.Key < item.SubItems.Count Then Place(cell.Value, item.SubItems(cell.Key).Bounds, shown)
+                ' From the last cell to the first: each control comes to the front, so the first cell's comes first.
+                For Each cell In item.CellControls.OrderByDescending(Function(c) c.Key)
+                    ' The first cell's control leaves the item's check box free.
+                    If cell.Key = 0 Then
+                        Place(cell.Value, item.GetBounds(SWF.ItemBoundsPortion.Label), shown)
+                    ElseIf cell.Key < item.SubItems.Count Then
+                        Place(cell.Value, item.SubItems(cell.Key).Bounds, shown)
+                    End If
                 Next
                 Dim panelItem = TryCast(item, ListViewPanelItem)
                 If panelItem IsNot Nothing Then
@@ -80,7 +100,11 @@ Namespace Gizmox.WebGUI.Forms
         Private Sub Place(control As SWF.Control, bounds As Rectangle, shown As HashSet(Of SWF.Control))
             ' The cell gives the control its place: a Dock set for the cell would dock it to the whole list.
             If control.Dock <> SWF.DockStyle.None Then control.Dock = SWF.DockStyle.None
-            If control.Parent IsNot Me Then Controls.Add(control)
+            If control.Parent IsNot Me Then
+                Controls.Add(control)
+                ' In front of the list's own item area, which would hide it.
+                control.BringToFront()
+            End If
             If control.Bounds <> bounds Then control.Bounds = bounds
             shown.Add(control)
         End Sub
@@ -200,15 +224,19 @@ Namespace Gizmox.WebGUI.Forms
                 Return Items.Add(text)
             End Function
 
-            ''' <summary>Adds a cell that holds the control.</summary>
+            ''' <summary>Adds a cell that holds the control; the cell's text is the control's text.</summary>
             Public Function Add(control As Control) As SWF.ListViewItem.ListViewSubItem
+                Dim c = CType(control, SWF.Control)
+                Dim subItem As SWF.ListViewItem.ListViewSubItem
                 If _owner._primeiraCelulaLivre Then
                     _owner._primeiraCelulaLivre = False
-                    _owner.CellControls(0) = CType(control, SWF.Control)
-                    Return Items(0)
+                    subItem = Items(0)
+                Else
+                    subItem = Items.Add("")
                 End If
-                Dim subItem = Items.Add("")
-                _owner.CellControls(Items.Count - 1) = CType(control, SWF.Control)
+                _owner.CellControls(Items.IndexOf(subItem)) = c
+                subItem.Text = c.Text
+                AddHandler c.TextChanged, Sub() subItem.Text = c.Text
                 Return subItem
             End Function
         End Class
