@@ -238,7 +238,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewComboBoxColumn
         Inherits DataGridViewColumn
         Public Sub New()
-            MyBase.New(New SWF.DataGridViewComboBoxCell())
+            MyBase.New(New DataGridViewComboBoxCell())
         End Sub
 
         Private ReadOnly Property Template As SWF.DataGridViewComboBoxCell
@@ -255,6 +255,24 @@ Namespace Gizmox.WebGUI.Forms
                 Template.DisplayStyleForCurrentCellOnly = value
             End Set
         End Property
+    End Class
+
+    ''' <summary>A combo cell shows the text (DisplayMember) of the item of its list whose ValueMember is the cell's value.</summary>
+    Public Class DataGridViewComboBoxCell
+        Inherits SWF.DataGridViewComboBoxCell
+
+        Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As SWF.DataGridViewCellStyle,
+                                                       valueTypeConverter As System.ComponentModel.TypeConverter, formattedValueTypeConverter As System.ComponentModel.TypeConverter,
+                                                       context As SWF.DataGridViewDataErrorContexts) As Object
+            Dim fonte = If(TypeOf DataSource Is System.ComponentModel.IListSource, CType(DataSource, System.ComponentModel.IListSource).GetList(), DataSource)
+            If value IsNot Nothing AndAlso TypeOf fonte Is IEnumerable AndAlso ValueMember <> "" AndAlso DisplayMember <> "" Then
+                For Each item In CType(fonte, IEnumerable)
+                    Dim campos = System.ComponentModel.TypeDescriptor.GetProperties(item)
+                    If Convert.ToString(campos(ValueMember).GetValue(item)) = Convert.ToString(value) Then Return Convert.ToString(campos(DisplayMember).GetValue(item))
+                Next
+            End If
+            Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+        End Function
     End Class
 
     ''' <summary>A column of links; ClientMode and Url are kept as set.</summary>
