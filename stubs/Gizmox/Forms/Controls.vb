@@ -162,11 +162,21 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
 
-    ''' <summary>A text box with a hint message (Message) for when it is empty.</summary>
+    ''' <summary>A text box that shows a hint (Message) while it is empty.</summary>
     Public Class WatermarkTextBox
         Inherits TextBox
 
         Public Property Message As String
+
+        Protected Overrides Sub WndProc(ByRef m As SWF.Message)
+            MyBase.WndProc(m)
+            Const WM_PAINT = &HF
+            If m.Msg = WM_PAINT AndAlso Text = "" AndAlso Not String.IsNullOrEmpty(Message) Then
+                Using g = CreateGraphics()
+                    SWF.TextRenderer.DrawText(g, Message, Font, New Drawing.Point(1, 2), Drawing.Color.Gray)
+                End Using
+            End If
+        End Sub
     End Class
 
     Public Class TextBoxValidation
