@@ -178,9 +178,17 @@ Namespace Gizmox.WebGUI.Hosting
             Loop
         End Sub
 
-        ''' <summary>What a page asks its browser to do: "open" opens the URL (args(0)) in the desktop's browser.</summary>
+        ''' <summary>
+        ''' What a page asks its browser to do: "open" opens the URL (args(0)) in the desktop's browser, or shows
+        ''' the address in a notice when there is no browser to open it.
+        ''' </summary>
         Friend Shared Sub RunClientAction(action As String, args As String())
-            If action = "open" Then Process.Start(New ProcessStartInfo(args(0)) With {.UseShellExecute = True})
+            If action <> "open" Then Return
+            Try
+                Process.Start(New ProcessStartInfo(args(0)) With {.UseShellExecute = True})
+            Catch ex As ComponentModel.Win32Exception
+                ShowMessage("Endereço a abrir:" & Environment.NewLine & args(0))
+            End Try
         End Sub
 
         Public Shared Function Download(data As Byte(), fileName As String) As String
