@@ -76,8 +76,7 @@ Namespace Gizmox.WebGUI.Forms
             End If
             Dim shown As New HashSet(Of SWF.Control)
             For Each item As ListViewItem In Items.OfType(Of ListViewItem)()
-                ' From the last cell to the first: each control comes to the front, so the first cell's comes first.
-                For Each cell In item.CellControls.OrderByDescending(Function(c) c.Key)
+                For Each cell In item.CellControls
                     ' The first cell's control leaves the item's check box free.
                     If cell.Key = 0 Then
                         Place(cell.Value, item.GetBounds(SWF.ItemBoundsPortion.Label), shown)
@@ -100,11 +99,7 @@ Namespace Gizmox.WebGUI.Forms
         Private Sub Place(control As SWF.Control, bounds As Rectangle, shown As HashSet(Of SWF.Control))
             ' The cell gives the control its place: a Dock set for the cell would dock it to the whole list.
             If control.Dock <> SWF.DockStyle.None Then control.Dock = SWF.DockStyle.None
-            If control.Parent IsNot Me Then
-                Controls.Add(control)
-                ' In front of the list's own item area, which would hide it.
-                control.BringToFront()
-            End If
+            If control.Parent IsNot Me Then Controls.Add(control)
             If control.Bounds <> bounds Then control.Bounds = bounds
             shown.Add(control)
         End Sub
@@ -231,10 +226,11 @@ Namespace Gizmox.WebGUI.Forms
                 If _owner._primeiraCelulaLivre Then
                     _owner._primeiraCelulaLivre = False
                     subItem = Items(0)
+                    _owner.CellControls(0) = c
                 Else
                     subItem = Items.Add("")
+                    _owner.CellControls(Items.Count - 1) = c
                 End If
-                _owner.CellControls(Items.IndexOf(subItem)) = c
                 subItem.Text = c.Text
                 AddHandler c.TextChanged, Sub() subItem.Text = c.Text
                 Return subItem
