@@ -154,6 +154,13 @@ Namespace Gizmox.WebGUI.Forms
             If e.KeyCode = SWF.Keys.Enter Then RaiseEvent EnterKeyDown(Me, New KeyEventArgs(e.KeyData))
         End Sub
 
+        ''' <summary>A multiline text box keeps its height when its font changes (Mono gives it one line's).</summary>
+        Protected Overrides Sub OnFontChanged(e As EventArgs)
+            Dim altura = Height
+            MyBase.OnFontChanged(e)
+            If Multiline AndAlso Height <> altura Then Height = altura
+        End Sub
+
         Protected Overrides Sub OnKeyPress(e As SWF.KeyPressEventArgs)
             If Validator IsNot Nothing AndAlso Not Char.IsControl(e.KeyChar) Then
                 e.Handled = Not Validator.IsValid(Text.Remove(SelectionStart, SelectionLength).Insert(SelectionStart, e.KeyChar))

@@ -71,6 +71,12 @@ Namespace Gizmox.WebGUI.Forms
             MyBase.OnLoad(e)
         End Sub
 
+        ''' <summary>As in Visual WebGUI, a control that is not docked and is added to a shown form lies in front of the others.</summary>
+        Protected Overrides Sub OnControlAdded(e As SWF.ControlEventArgs)
+            MyBase.OnControlAdded(e)
+            If IsHandleCreated AndAlso e.Control.Dock = SWF.DockStyle.None Then e.Control.BringToFront()
+        End Sub
+
         Protected Overrides Sub OnFormClosing(e As SWF.FormClosingEventArgs)
             Dim args As New FormClosingEventArgs(e.CloseReason, e.Cancel)
             _closing = True
