@@ -107,23 +107,51 @@ Namespace Gizmox.WebGUI.Forms
             MyBase.OnLoad(e)
         End Sub
 
-        Private _placing As Boolean
+        Private _colocados As Boolean
 
         ''' <summary>
-        ''' As the designers place them (Menus: the menu row at the top, the submenus under it), a flow panel
-        ''' docked Bottom lies above the flow panel docked Top beside it, and the two do not overlap.
+        ''' Where a designer placed a control docked Bottom above one docked Top (Menus: the menu row, then the
+        ''' submenus; ctrlRecuperacaoAtividade: the proponent, the dates, then the button row), Visual WebGUI shows
+        ''' the docked controls as the designer placed them: the stand-in stacks them from the top in that order,
+        ''' each across the whole width, keeps their own controls where the designer put them, and makes the
+        ''' control high enough for the last one to begin inside it.
         ''' </summary>
         Protected Overrides Sub OnLayout(e As SWF.LayoutEventArgs)
-            If _placing Then Return
+            If Not _colocados Then
+                _colocados = True
+                Dim docados = Controls.Cast(Of SWF.Control)().Where(Function(c) c.Dock <> SWF.DockStyle.None).OrderBy(Function(c) c.Top).ToList()
+                If docados.Any(Function(b) b.Dock = SWF.DockStyle.Bottom AndAlso docados.Any(Function(t) t.Dock = SWF.DockStyle.Top AndAlso t.Top > b.Top)) Then
+                    Dim y = 0
+                    For Each c In docados
+                        ComoDesenhado(c)
+                        c.Dock = SWF.DockStyle.None
+                        c.Anchor = SWF.AnchorStyles.Top Or SWF.AnchorStyles.Left Or SWF.AnchorStyles.Right
+                        c.SetBounds(0, y, ClientSize.Width, c.Height)
+                        y += c.Height
+                    Next
+                    If y - docados.Last().Height >= Height Then Height = y
+                End If
+            End If
             MyBase.OnLayout(e)
-            Dim flows = Controls.OfType(Of FlowLayoutPanel)().ToList()
-            Dim fundo = flows.Find(Function(f) f.Dock = SWF.DockStyle.Bottom)
-            Dim topo = flows.Find(Function(f) f.Dock = SWF.DockStyle.Top)
-            If fundo Is Nothing OrElse topo Is Nothing Then Return
-            _placing = True
-            fundo.Top = DisplayRectangle.Top
-            topo.Top = fundo.Bottom
-            _placing = False
+        End Sub
+
+        ''' <summary>
+        ''' The docked controls inside the control keep the places the designer gave them (those that reach its right
+        ''' side stretch with it); one docked Fill ends where a control beside it begins.
+        ''' </summary>
+        Private Shared Sub ComoDesenhado(c As SWF.Control)
+            For Each filho As SWF.Control In c.Controls
+                ComoDesenhado(filho)
+                If filho.Dock = SWF.DockStyle.None Then Continue For
+                Dim limites = filho.Bounds
+                If filho.Dock = SWF.DockStyle.Fill Then
+                    limites.Width = c.Controls.Cast(Of SWF.Control)().Where(Function(s) s IsNot filho AndAlso s.Left > limites.Left AndAlso s.Top < limites.Bottom AndAlso s.Bottom > limites.Top).
+                        Select(Function(s) s.Left).DefaultIfEmpty(limites.Right).Min() - limites.Left
+                End If
+                filho.Dock = SWF.DockStyle.None
+                filho.Bounds = limites
+                filho.Anchor = SWF.AnchorStyles.Top Or SWF.AnchorStyles.Left Or If(limites.Right >= c.ClientSize.Width, SWF.AnchorStyles.Right, SWF.AnchorStyles.None)
+            Next
         End Sub
 
     End Class

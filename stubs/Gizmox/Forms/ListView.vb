@@ -84,9 +84,10 @@ Namespace Gizmox.WebGUI.Forms
                         Place(cell.Value, item.SubItems(cell.Key).Bounds, shown)
                     End If
                 Next
+                ' An item's panel is in the list while it is shown (Mono does not show a hidden child that is shown again).
                 Dim panelItem = TryCast(item, ListViewPanelItem)
-                If panelItem IsNot Nothing Then
-                    Dim panel = CType(panelItem.Panel, SWF.Control)
+                Dim panel = If(panelItem Is Nothing, Nothing, CType(panelItem.Panel, SWF.Control))
+                If panel IsNot Nothing AndAlso panel.Visible Then
                     Place(panel, New Rectangle(item.Bounds.Left, item.Bounds.Bottom, ClientSize.Width, panel.Height), shown)
                 End If
             Next
