@@ -25,16 +25,20 @@ Namespace Gizmox.WebGUI.Forms
                 Return ClientSize
             End Get
             Set(value As Drawing.Size)
+                _conteudo = value
                 ClientSize = value
             End Set
         End Property
+
+        ''' <summary>The content's size that was set, kept when the style changes the window's frame.</summary>
+        Private _conteudo As Drawing.Size
 
         Public Shadows Property Width As Integer
             Get
                 Return ClientSize.Width
             End Get
             Set(value As Integer)
-                ClientSize = New Drawing.Size(value, ClientSize.Height)
+                Size = New Drawing.Size(value, ClientSize.Height)
             End Set
         End Property
 
@@ -43,7 +47,7 @@ Namespace Gizmox.WebGUI.Forms
                 Return ClientSize.Height
             End Get
             Set(value As Integer)
-                ClientSize = New Drawing.Size(ClientSize.Width, value)
+                Size = New Drawing.Size(ClientSize.Width, value)
             End Set
         End Property
 
@@ -68,6 +72,7 @@ Namespace Gizmox.WebGUI.Forms
         Protected Overrides Sub OnLoad(e As EventArgs)
             DesktopHost.Current.FormShown(Me)
             DesktopHost.OnControlLoading(Me)
+            If Not _conteudo.IsEmpty Then ClientSize = _conteudo
             MyBase.OnLoad(e)
         End Sub
 
