@@ -69,6 +69,16 @@ Namespace Gizmox.WebGUI.Forms
             MyBase.Dispose()
         End Sub
 
+        Private _colocados As Boolean
+
+        Protected Overrides Sub OnLayout(e As SWF.LayoutEventArgs)
+            If Not _colocados Then
+                _colocados = True
+                UserControl.FundoNoTopo(Me)
+            End If
+            MyBase.OnLayout(e)
+        End Sub
+
         Protected Overrides Sub OnLoad(e As EventArgs)
             DesktopHost.Current.FormShown(Me)
             DesktopHost.OnControlLoading(Me)
@@ -136,8 +146,20 @@ Namespace Gizmox.WebGUI.Forms
                     Next
                     If y - docados.Last().Height >= Height Then Height = y
                 End If
+                FundoNoTopo(Me)
             End If
             MyBase.OnLayout(e)
+        End Sub
+
+        ''' <summary>
+        ''' A control that its designer docked Bottom but placed at the top of its container (the message box's title,
+        ''' the image viewer's picture) lies at the top, where Visual WebGUI shows it.
+        ''' </summary>
+        Friend Shared Sub FundoNoTopo(c As SWF.Control)
+            For Each filho As SWF.Control In c.Controls
+                FundoNoTopo(filho)
+                If filho.Dock = SWF.DockStyle.Bottom AndAlso filho.Top = 0 AndAlso filho.Bottom < c.ClientSize.Height Then filho.Dock = SWF.DockStyle.Top
+            Next
         End Sub
 
         ''' <summary>
