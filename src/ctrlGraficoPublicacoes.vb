@@ -28,7 +28,7 @@ Public Class ctrlGraficoPublicacoes
         Dim data As List(Of InfoGrafico) = New List(Of InfoGrafico)
 
 
-        If g.QuestionarioId = HeteroAvaliacao.ID Then
+        If g.QuestionarioId = HeteroAvaliacao.ID OrElse g.QuestionarioId = HeteroAvaliacaoNaoAlunos.ID Then
 
             If g.Opcao2 <> "" Then
                 Dim lstAlunos = sessao.listaAtividadesParticipantesParaGraficos.SelectMany(Function(x) x.Value.Alunos).ToList

@@ -72,10 +72,10 @@ Public Class ctrlRecuperacaoAtividade
             Me.atv.Questionario(PAAServices.Questionarios.Proposta.Estrutura) = {New PAAServices.Questionarios.PerguntaComRespostas.Resposta With {.ID = CStr(est.Id), .ValorText = est.Nome}}.ToList()
         End If
 
-        Dim dtlDinamiztores As DataList = Nothing
-        ' This keeps the last DataList in PAData, and Populate adds one per call.
+        Dim dtlDinamiztores As DataListToRecover = Nothing
+        ' This keeps the last DataListToRecover in PAData, and Populate adds one per call.
         For Each item As Control In PAData.Controls
-            dtlDinamiztores = TryCast(item, DataList)
+            dtlDinamiztores = TryCast(item, DataListToRecover)
         Next
         If dtlDinamiztores IsNot Nothing Then
             Me.atv.Questionario(PAAServices.Questionarios.Proposta.Datas) = dtlDinamiztores.Reposta().Respostas

@@ -597,6 +597,27 @@ Public Class ConsultaTests
     End Sub
 
     <Fact>
+    Public Sub PublicChartsOnTheParticipantsQuestionnairesCountTheirAnswers()
+        FreshProgramWithUser("consulta", Senha, Perfil.Consulta)
+        Dim museu = NovaAtividade(NovoPlano(), "Visita ao museu", "Visita de estudo", EstadoAtivade.Avaliada, True)
+        AvaliacaoDeOutro(museu, 2, "Sim", "-")
+        AvaliacaoDeOutro(museu, 3, "Sim", "-")
+        AvaliacaoDeOutro(museu, 4, "Não", "-")
+        RespostaDeAluno(museu, "1001", "5")
+        PAAServices.GraficosPublicacoes.GraficosPublicacoesService.Save(New PAAServices.GraficosPublicacoes.GraficoPublicacoes With {
+            .Titulo = "Objetivos", .QuestionarioId = HeteroAvaliacaoNaoAlunos.ID, .Opcao1 = Objetivos, .Tipologia = PAAServices.GraficosPublicacoes.GraficosPublicacoesEnums.TipoGrafico.BarrasAbs})
+        PAAServices.GraficosPublicacoes.GraficosPublicacoesService.Save(New PAAServices.GraficosPublicacoes.GraficoPublicacoes With {
+            .Titulo = "Gostei", .QuestionarioId = HeteroAvaliacao.ID, .Opcao1 = Gostei, .Tipologia = PAAServices.GraficosPublicacoes.GraficosPublicacoesEnums.TipoGrafico.BarrasAbs})
+        Dim host = Entra("consulta", Perfil.Consulta)
+        Dim menu = Mostra(New MenuAnalisePublicacoes())
+        menu.Populate()
+        host.DoEvents()
+        Dim tiles = Find(Of FlowLayoutPanel)(menu, "FlowGraficos").Controls.OfType(Of ctrlGraficoPublicacoes)().ToList()
+        Assert.Equal(New Dictionary(Of String, Double) From {{"Não", 1}, {"Sim", 2}}, Contagens(Dados(tiles(0))))
+        Assert.Equal(New Dictionary(Of String, Double) From {{"5", 1}}, Contagens(Dados(tiles(1))))
+    End Sub
+
+    <Fact>
     Public Sub ChartWithoutTitleOrSeriesIsNotSaved()
         FreshProgramWithUser("consulta", Senha, Perfil.Consulta)
         NovoPlano()

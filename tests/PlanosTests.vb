@@ -565,6 +565,7 @@ Public Class PlanosTests
         Dim anterior = NovoPlano(Ano - 1)
         Dim a = NovaAtividade(anterior, "Clube de xadrez", Nothing, EstadoAtivade.Realizada, plurianual:=True)
         a.Questionario(Proposta.Estrutura) = New List(Of PerguntaComRespostas.Resposta) From {New PerguntaComRespostas.Resposta With {.ID = "0", .ValorText = "Desporto escolar"}}
+        a.Questionario(Proposta.Datas) = New List(Of PerguntaComRespostas.Resposta) From {New PerguntaComRespostas.Resposta With {.ID = "", .ValorText = "10-03-2024 das 09:00 às 12:00"}}
         AtividadeService.Save(a)
         NovaAtividade(anterior, "Visita ao museu", Nothing, EstadoAtivade.Realizada)
         NovoPlano(Ano)
@@ -579,6 +580,9 @@ Public Class PlanosTests
                 Assert.Equal("Clube de xadrez", lv.Items(0).Text)
                 Dim ctrl = DirectCast(DirectCast(lv.Items(0), G.ListViewPanelItem).Panel, ctrlRecuperacaoAtividade)
                 Find(Of G.ComboBox)(ctrl, "cmbProponentes").SelectedValue = vera
+                ' A date added in the panel, beside the old one moved by a year.
+                Find(Of G.MaskedTextBox)(ctrl, "mskData").Text = "10-11-2024"
+                Clica(ctrl, "btAddData")
                 Clica(ctrl, "btnGuardar")
                 Assert.Equal(0, lv.Items.Count)
                 f.Close()
@@ -588,6 +592,7 @@ Public Class PlanosTests
         Assert.Equal("Clube de xadrez", copia.Nome())
         Assert.Equal(vera, copia.IDUtilizador)
         Assert.Equal(EstadoAtivade.Ativada, copia.EstadoAtivade)
+        Assert.Equal({"10-03-2025 das 09:00 às 12:00", "10-11-2024 das 00:00 às 23:59"}, copia.Questionario(Proposta.Datas).Select(Function(r) r.ValorText))
         Assert.Single(PlanoAnualService.GetAtividadesRecuperadas(Ano))
     End Sub
 
