@@ -4,7 +4,7 @@
 # Idempotent: quick when everything is there already.
 set -e
 export DEBIAN_FRONTEND=noninteractive
-PKGS="mono-complete xvfb xauth fonts-dejavu-core mariadb-server mariadb-client mono-fastcgi-server4 nginx-light"
+PKGS="mono-complete xvfb xauth fonts-dejavu-core fonts-wine mariadb-server mariadb-client mono-fastcgi-server4 nginx-light"
 missing=""
 for p in $PKGS; do
   dpkg-query -W -f='${Status}' "$p" 2>/dev/null | grep -q "install ok installed" || missing="$missing $p"
@@ -12,6 +12,15 @@ done
 if [ -n "$missing" ]; then
   apt-get update -qq
   apt-get install -y -qq --no-install-recommends $missing >/dev/null
+fi
+
+# The designers' fonts: Tahoma is Wine's (fonts-wine keeps it outside fontconfig's folders), and
+# Trebuchet MS, which no package serves, falls back to it (scripts/fonts.conf), not to the wider DejaVu Sans.
+mkdir -p /usr/local/share/fonts
+ln -sf /usr/share/wine/fonts/tahoma.ttf /usr/share/wine/fonts/tahomabd.ttf /usr/local/share/fonts/
+if ! cmp -s "$(dirname "$0")/fonts.conf" /etc/fonts/conf.d/60-calnevex.conf; then
+  cp "$(dirname "$0")/fonts.conf" /etc/fonts/conf.d/60-calnevex.conf
+  fc-cache -f >/dev/null
 fi
 
 if ! mysqladmin ping --silent 2>/dev/null; then

@@ -140,6 +140,8 @@ Namespace Gizmox.WebGUI.Hosting
             Else
                 _CurrentForm = CType(Activator.CreateInstance(formType), Forms.Form)
                 _CurrentForm.Show()
+                ' Visual WebGUI's main form is the page: it fills the browser window as this one fills the screen.
+                If Session.IsLoggedOn Then DirectCast(_CurrentForm, SWF.Form).Bounds = SWF.Screen.PrimaryScreen.WorkingArea
             End If
             For Each f In before
                 f.Close()
