@@ -7,7 +7,10 @@ Imports System.Reflection
 
 Namespace Gizmox.WebGUI.Common.Resources
 
-    ''' <summary>A resource that the page shows; converts to the image it holds (a small blank image when there is none).</summary>
+    ''' <summary>
+    ''' A resource that the page shows; converts to the image it holds (a small blank image when there is none),
+    ''' as 32-bit ARGB, which Mono draws on the screen as it draws no 24-bit image (JPEG, RGB PNG).
+    ''' </summary>
     Public MustInherit Class ResourceHandle
 
         Private _image As Image
@@ -19,7 +22,7 @@ Namespace Gizmox.WebGUI.Common.Resources
             If _image Is Nothing Then
                 Dim bytes = GetBytes()
                 Try
-                    _image = If(bytes Is Nothing OrElse bytes.Length = 0, Nothing, Image.FromStream(New MemoryStream(bytes)))
+                    _image = If(bytes Is Nothing OrElse bytes.Length = 0, Nothing, New Bitmap(Image.FromStream(New MemoryStream(bytes))))
                 Catch ex As ArgumentException
                     _image = Nothing
                 End Try

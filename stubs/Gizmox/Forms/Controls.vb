@@ -98,7 +98,7 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.GroupBox
     End Class
 
-    ''' <summary>A group box that collapses to its caption while IsExpanded is False.</summary>
+    ''' <summary>A group box that collapses to its caption while IsExpanded is False; its content keeps its size, hidden under the caption.</summary>
     Public Class ExpandableGroupBox
         Inherits GroupBox
         Implements ISupportInitialize
@@ -115,8 +115,11 @@ Namespace Gizmox.WebGUI.Forms
                 _isExpanded = value
                 If value Then
                     Height = _expandedHeight
+                    ResumeLayout()
+                    Invalidate(True)
                 Else
                     _expandedHeight = Height
+                    SuspendLayout()
                     Height = Font.Height + 8
                 End If
             End Set
@@ -220,6 +223,28 @@ Namespace Gizmox.WebGUI.Forms
 
     Partial Public Class MonthCalendar
         Inherits SWF.MonthCalendar
+
+        ''' <summary>
+        ''' Mono draws each day with LineLimit in a cell lower than the font's line, so no day shows: the days are
+        ''' drawn without it, as the browser draws them.
+        ''' </summary>
+        Public Sub New()
+            Dim formato = CType(GetType(SWF.MonthCalendar).GetField("centered_format", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Me), Drawing.StringFormat)
+            formato.FormatFlags = formato.FormatFlags And Not Drawing.StringFormatFlags.LineLimit
+        End Sub
+
+        ''' <summary>Mono heads the columns with the culture's abbreviated day names, whole words in its Portuguese data: three letters each, as the browser shows them.</summary>
+        Protected Overrides Sub OnPaint(e As SWF.PaintEventArgs)
+            Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+            Dim curta = CType(cultura.Clone(), Globalization.CultureInfo)
+            curta.DateTimeFormat.AbbreviatedDayNames = cultura.DateTimeFormat.AbbreviatedDayNames.Select(Function(d) d.Substring(0, Math.Min(3, d.Length))).ToArray()
+            Threading.Thread.CurrentThread.CurrentCulture = curta
+            Try
+                MyBase.OnPaint(e)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = cultura
+            End Try
+        End Sub
 
         ''' <summary>Raised when the selected date changes.</summary>
         Public Event ValueChanged As EventHandler

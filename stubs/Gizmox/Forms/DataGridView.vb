@@ -275,7 +275,7 @@ Namespace Gizmox.WebGUI.Forms
         End Function
     End Class
 
-    ''' <summary>A column of links; ClientMode and Url are kept as set.</summary>
+    ''' <summary>A column of links; ClientMode and Url are kept as set. An empty link colour is the default one, as in Visual WebGUI.</summary>
     Public Class DataGridViewLinkColumn
         Inherits DataGridViewColumn
         Public Sub New()
@@ -288,6 +288,8 @@ Namespace Gizmox.WebGUI.Forms
             End Get
         End Property
 
+        Private Shared ReadOnly Padrao As New SWF.DataGridViewLinkCell()
+
         Public Property ClientMode As Boolean
         Public Property Url As String
 
@@ -296,7 +298,7 @@ Namespace Gizmox.WebGUI.Forms
                 Return Template.LinkColor
             End Get
             Set(value As Color)
-                Template.LinkColor = value
+                Template.LinkColor = If(value.IsEmpty, Padrao.LinkColor, value)
             End Set
         End Property
 
@@ -305,7 +307,7 @@ Namespace Gizmox.WebGUI.Forms
                 Return Template.ActiveLinkColor
             End Get
             Set(value As Color)
-                Template.ActiveLinkColor = value
+                Template.ActiveLinkColor = If(value.IsEmpty, Padrao.ActiveLinkColor, value)
             End Set
         End Property
 
@@ -314,7 +316,7 @@ Namespace Gizmox.WebGUI.Forms
                 Return Template.VisitedLinkColor
             End Get
             Set(value As Color)
-                Template.VisitedLinkColor = value
+                Template.VisitedLinkColor = If(value.IsEmpty, Padrao.VisitedLinkColor, value)
             End Set
         End Property
 

@@ -84,6 +84,7 @@ Namespace Gizmox.WebGUI.Forms
             DesktopHost.OnControlLoading(Me)
             If Not _conteudo.IsEmpty Then ClientSize = _conteudo
             MyBase.OnLoad(e)
+            UserControl.CaixasAFrente(Me)
         End Sub
 
         ''' <summary>As in Visual WebGUI, a control that is not docked and is added to a shown form lies in front of the others.</summary>
@@ -159,6 +160,18 @@ Namespace Gizmox.WebGUI.Forms
             For Each filho As SWF.Control In c.Controls
                 FundoNoTopo(filho)
                 If filho.Dock = SWF.DockStyle.Bottom AndAlso filho.Top = 0 AndAlso filho.Bottom < c.ClientSize.Height Then filho.Dock = SWF.DockStyle.Top
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Visual WebGUI's labels are transparent: a text box that a label's box covers (JWarningPropostaAprovador's
+        ''' search boxes, moved over their captions) shows whole and takes the clicks, so it lies in front of the label.
+        ''' </summary>
+        Friend Shared Sub CaixasAFrente(c As SWF.Control)
+            For Each filho In c.Controls.Cast(Of SWF.Control)().ToList()
+                CaixasAFrente(filho)
+                If TypeOf filho Is SWF.TextBoxBase AndAlso filho.Dock = SWF.DockStyle.None AndAlso
+                    c.Controls.OfType(Of SWF.Label)().Any(Function(l) l.Dock = SWF.DockStyle.None AndAlso l.Bounds.IntersectsWith(filho.Bounds)) Then filho.BringToFront()
             Next
         End Sub
 

@@ -68,8 +68,9 @@ Namespace Gizmox.WebGUI.Forms
 
         ''' <summary>Places the controls of the cells over their cells, and each item's panel under its row.</summary>
         Private Sub PlaceItemControls() Handles _layoutTimer.Tick
-            ' The rows are as high as the controls in their cells (Mono's rows are as high as the small images).
-            Dim altura = Items.OfType(Of ListViewItem)().SelectMany(Function(i) i.CellControls.Values).
+            ' The rows are as high as the controls in their cells (Mono's rows are as high as the small images);
+            ' a panel fills its cell, as in Visual WebGUI, and gives the row no height.
+            Dim altura = Items.OfType(Of ListViewItem)().SelectMany(Function(i) i.CellControls.Values).Where(Function(c) TypeOf c IsNot SWF.Panel).
                 Select(Function(c) If(TypeOf c Is SWF.Label, c.PreferredSize.Height, c.Height)).DefaultIfEmpty(0).Max()
             If altura > Font.Height AndAlso (SmallImageList Is Nothing OrElse SmallImageList.ImageSize.Height < altura) Then
                 SmallImageList = New SWF.ImageList With {.ImageSize = New Size(1, Math.Min(altura, 256))}
