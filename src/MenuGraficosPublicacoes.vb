@@ -23,7 +23,8 @@ Public Class MenuGraficosPublicacoes
             UserSession.Get.listaAtividadesAvaliadasParaGraficos = PAAServices.Atividades.AtividadeService.GetAllDataPublicada(UserSession.Get.AnoLetivo, False)
         End If
         'se existir gráfico que use a informação da heteroavaliação ir buscar
-        If lGraficos.Where(Function(x) PAAServices.Questionarios.HeteroAvaliacao.ID = x.QuestionarioId).Any Then
+        If lGraficos.Where(Function(x) {PAAServices.Questionarios.HeteroAvaliacao.ID,
+                                        PAAServices.Questionarios.HeteroAvaliacaoNaoAlunos.ID}.Contains(x.QuestionarioId)).Any Then
             UserSession.Get.listaAtividadesParticipantesParaGraficos = PAAServices.Atividades.ActivityResponses.GetAllDataPublicada(UserSession.Get.AnoLetivo)
         End If
         DesenhaGraficos()

@@ -606,10 +606,17 @@ Public Class ConsultaTests
         RespostaDeAluno(museu, "1001", "5")
         PAAServices.GraficosPublicacoes.GraficosPublicacoesService.Save(New PAAServices.GraficosPublicacoes.GraficoPublicacoes With {
             .Titulo = "Objetivos", .QuestionarioId = HeteroAvaliacaoNaoAlunos.ID, .Opcao1 = Objetivos, .Tipologia = PAAServices.GraficosPublicacoes.GraficosPublicacoesEnums.TipoGrafico.BarrasAbs})
-        PAAServices.GraficosPublicacoes.GraficosPublicacoesService.Save(New PAAServices.GraficosPublicacoes.GraficoPublicacoes With {
-            .Titulo = "Gostei", .QuestionarioId = HeteroAvaliacao.ID, .Opcao1 = Gostei, .Tipologia = PAAServices.GraficosPublicacoes.GraficosPublicacoesEnums.TipoGrafico.BarrasAbs})
         Dim host = Entra("consulta", Perfil.Consulta)
         Dim menu = Mostra(New MenuAnalisePublicacoes())
+        menu.Populate()
+        host.DoEvents()
+        Dim tile = Find(Of FlowLayoutPanel)(menu, "FlowGraficos").Controls.OfType(Of ctrlGraficoPublicacoes)().Single()
+        Assert.Equal(New Dictionary(Of String, Double) From {{"Não", 1}, {"Sim", 2}}, Contagens(Dados(tile)))
+
+        ' Beside a chart on the students' questionnaire, which counts the students' answers.
+        PAAServices.GraficosPublicacoes.GraficosPublicacoesService.Save(New PAAServices.GraficosPublicacoes.GraficoPublicacoes With {
+            .Titulo = "Gostei", .QuestionarioId = HeteroAvaliacao.ID, .Opcao1 = Gostei, .Tipologia = PAAServices.GraficosPublicacoes.GraficosPublicacoesEnums.TipoGrafico.BarrasAbs})
+        menu = Mostra(New MenuAnalisePublicacoes())
         menu.Populate()
         host.DoEvents()
         Dim tiles = Find(Of FlowLayoutPanel)(menu, "FlowGraficos").Controls.OfType(Of ctrlGraficoPublicacoes)().ToList()
