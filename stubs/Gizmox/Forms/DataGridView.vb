@@ -41,6 +41,24 @@ Namespace Gizmox.WebGUI.Forms
         Protected Overrides Sub OnCellClick(e As SWF.DataGridViewCellEventArgs)
             Dim g = Args(e)
             MyBase.OnCellClick(g)
+            ' As in Visual WebGUI, a mouse click on a check box cell reaches the handlers once the box has changed
+            ' (Mono raises CellClick when the button goes down and changes the box when it comes up).
+            If MouseButtons <> SWF.MouseButtons.None AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso
+                TypeOf Rows(e.RowIndex).Cells(e.ColumnIndex) Is SWF.DataGridViewCheckBoxCell Then
+                _cliqueNaCaixa = g
+                Return
+            End If
+            RaiseEvent CellClick(Me, g)
+        End Sub
+
+        Private _cliqueNaCaixa As DataGridViewCellEventArgs
+
+        Protected Overrides Sub OnMouseClick(e As SWF.MouseEventArgs)
+            MyBase.OnMouseClick(e)
+            If _cliqueNaCaixa Is Nothing Then Return
+            Dim g = _cliqueNaCaixa
+            _cliqueNaCaixa = Nothing
+            If IsCurrentCellInEditMode Then CommitEdit(SWF.DataGridViewDataErrorContexts.Commit)
             RaiseEvent CellClick(Me, g)
         End Sub
 
