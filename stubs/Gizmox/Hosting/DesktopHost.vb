@@ -173,11 +173,23 @@ Namespace Gizmox.WebGUI.Hosting
 
         ''' <summary>Waits, handling window messages, until the shown form is closed.</summary>
         Friend Sub WaitUntilClosed(form As Forms.Form)
+            ' The control whose click shows the form (a label) holds the mouse until its handler ends: it lets it go, or
+            ' every later click would reach it again.
+            For Each f In _open
+                SoltaRato(f)
+            Next
             Do While _open.Contains(form)
                 RaiseEvent WaitingForClose(form)
                 DoEvents()
                 If _open.Contains(form) Then Thread.Sleep(10)
             Loop
+        End Sub
+
+        Private Shared Sub SoltaRato(c As SWF.Control)
+            If c.Capture Then c.Capture = False
+            For Each filho As SWF.Control In c.Controls
+                SoltaRato(filho)
+            Next
         End Sub
 
         ''' <summary>
