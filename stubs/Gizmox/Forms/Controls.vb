@@ -116,7 +116,6 @@ Namespace Gizmox.WebGUI.Forms
                 If value Then
                     Height = _expandedHeight
                     ResumeLayout()
-                    Invalidate(True)
                 Else
                     _expandedHeight = Height
                     SuspendLayout()
