@@ -27,7 +27,7 @@ Partial Class menuFiltros
         '
         'lblWarning
         '
-        Me.lblWarning.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
+        Me.lblWarning.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill
         Me.lblWarning.Location = New System.Drawing.Point(100, 0)
         Me.lblWarning.Name = "lblWarning"
         Me.lblWarning.Size = New System.Drawing.Size(850, 23)
@@ -36,7 +36,7 @@ Partial Class menuFiltros
         'btnFiltros
         '
         Me.btnFiltros.CustomTemplate = "btFuncionalidade"
-        Me.btnFiltros.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill
+        Me.btnFiltros.Dock = Gizmox.WebGUI.Forms.DockStyle.Left
         Me.btnFiltros.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFiltros.Location = New System.Drawing.Point(0, 0)
         Me.btnFiltros.Name = "btnFiltros"
@@ -47,7 +47,7 @@ Partial Class menuFiltros
         'Button1
         '
         Me.Button1.CustomTemplate = "btFuncionalidade"
-        Me.Button1.Dock = Gizmox.WebGUI.Forms.DockStyle.Left
+        Me.Button1.Dock = Gizmox.WebGUI.Forms.DockStyle.Right
         Me.Button1.Location = New System.Drawing.Point(950, 0)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(50, 23)
