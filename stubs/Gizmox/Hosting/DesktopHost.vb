@@ -12,7 +12,8 @@
 '                                  Initializes a new session, shows the logon form (its Load runs) and returns
 '                                  at once: no message loop. mainType may be Nothing (then it is named "").
 '   DesktopHost.Run(args)          Reads the configuration section <WebGUI> (WebGUIConfigurationHandler), shows
-'                                  the logon form and runs the message loop until the last window closes.
+'                                  the logon form and runs the message loop until the last window closes. An
+'                                  exception that an event handler throws shows its message in a notice window.
 '   DesktopHost.Current            The host of the process (initialized with no arguments when first used).
 '   host.Session / host.Context    What forms reach as Session (SessionID, IsLoggedOn) and Context (IContext).
 '   host.HttpContext               The web context set on the thread that initialized the host.
@@ -114,6 +115,8 @@ Namespace Gizmox.WebGUI.Hosting
             host._mainTypeName = config.Applications.Values.First()
             host._loop = New SWF.ApplicationContext()
             AddHandler SWF.Application.Idle, Sub() host.ProcessPendingSwitch()
+            ' As Visual WebGUI ends a request whose event threw: its message is shown and the application goes on.
+            AddHandler SWF.Application.ThreadException, Sub(sender, e) ShowMessage(e.Exception.Message)
             host.ShowStartForm()
             If host._open.Count > 0 Then SWF.Application.Run(host._loop)
         End Sub
