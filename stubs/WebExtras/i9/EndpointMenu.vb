@@ -26,6 +26,8 @@ Namespace i9.endpoint
             Controls.Add(barra)
             dgChaves.Columns.Add("App", "Aplicação")
             dgChaves.Columns.Add("Chave", "Chave (cabeçalho RequestAppKey)")
+            ' The school hands the whole key to the other app: the column shows it whole.
+            dgChaves.Columns("Chave").AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
             dgChaves.Columns.Add("Descricao", "Descrição")
             dgChaves.Columns.Add("CriadaEm", "Criada em")
             cmbApp.Items.AddRange([Enum].GetValues(GetType(AppItem)).Cast(Of Object)().ToArray())
