@@ -13,7 +13,8 @@
 '                                  at once: no message loop. mainType may be Nothing (then it is named "").
 '   DesktopHost.Run(args)          Reads the configuration section <WebGUI> (WebGUIConfigurationHandler), shows
 '                                  the logon form and runs the message loop until the last window closes. An
-'                                  exception that an event handler throws shows its message in a notice window.
+'                                  exception that an event handler throws shows its message in a notice window;
+'                                  the mouse wheel acts on the control under the pointer, and changes no combo.
 '   DesktopHost.Current            The host of the process (initialized with no arguments when first used).
 '   host.Session / host.Context    What forms reach as Session (SessionID, IsLoggedOn) and Context (IContext).
 '   host.HttpContext               The web context set on the thread that initialized the host.
@@ -117,6 +118,7 @@ Namespace Gizmox.WebGUI.Hosting
             AddHandler SWF.Application.Idle, Sub() host.ProcessPendingSwitch()
             ' As Visual WebGUI ends a request whose event threw: its message is shown and the application goes on.
             AddHandler SWF.Application.ThreadException, Sub(sender, e) ShowMessage(e.Exception.Message)
+            SWF.Application.AddMessageFilter(New RodaNoPonteiro(host))
             host.ShowStartForm()
             If host._open.Count > 0 Then SWF.Application.Run(host._loop)
         End Sub
@@ -187,6 +189,45 @@ Namespace Gizmox.WebGUI.Hosting
                 If _open.Contains(form) Then Thread.Sleep(10)
             Loop
         End Sub
+
+        ''' <summary>
+        ''' As in the browser, the wheel acts on what lies under the pointer (Mono sends it to the focused control), and a
+        ''' combo's or a number box's value changes only when the user picks it: over one, the wheel goes to its container.
+        ''' </summary>
+        Private Class RodaNoPonteiro
+            Implements SWF.IMessageFilter
+
+            Private Shared ReadOnly Envia As Reflection.MethodInfo = GetType(SWF.Control).Assembly.GetType("System.Windows.Forms.XplatUI").
+                GetMethod("SendMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(SWF.Message).MakeByRefType()}, Nothing)
+            Private ReadOnly _host As DesktopHost
+
+            Public Sub New(host As DesktopHost)
+                _host = host
+            End Sub
+
+            Public Function PreFilterMessage(ByRef m As SWF.Message) As Boolean Implements SWF.IMessageFilter.PreFilterMessage
+                Const WM_MOUSEWHEEL = &H20A
+                Dim origem = SWF.Control.FromHandle(m.HWnd)
+                ' A list dropped down from a combo lies outside the forms: it scrolls as it is.
+                If m.Msg <> WM_MOUSEWHEEL OrElse (origem IsNot Nothing AndAlso TypeOf origem.TopLevelControl IsNot SWF.Form) Then Return False
+                Dim p = SWF.Cursor.Position
+                Dim alvo As SWF.Control = _host._open.LastOrDefault(Function(f) f.Visible AndAlso f.Bounds.Contains(p))
+                Dim filho = alvo
+                Do While filho IsNot Nothing
+                    alvo = filho
+                    filho = alvo.GetChildAtPoint(alvo.PointToClient(p), SWF.GetChildAtPointSkip.Invisible)
+                Loop
+                Dim c = alvo
+                Do While c IsNot Nothing
+                    If TypeOf c Is SWF.ComboBox OrElse TypeOf c Is SWF.UpDownBase Then alvo = c.Parent
+                    c = c.Parent
+                Loop
+                If alvo Is Nothing Then Return False
+                Dim ponto = alvo.PointToClient(p)
+                Envia.Invoke(Nothing, {SWF.Message.Create(alvo.Handle, m.Msg, m.WParam, New IntPtr((ponto.Y << 16) Or (ponto.X And &HFFFF)))})
+                Return True
+            End Function
+        End Class
 
         Private Shared Sub SoltaRato(c As SWF.Control)
             If c.Capture Then c.Capture = False
