@@ -76,7 +76,9 @@ Namespace Gizmox.WebGUI.Forms
                 SmallImageList = New SWF.ImageList With {.ImageSize = New Size(1, Math.Min(altura, 256))}
             End If
             Dim shown As New HashSet(Of SWF.Control)
-            For Each item As ListViewItem In Items.OfType(Of ListViewItem)()
+            ' The rows scrolled above the first one shown have their controls taken out, or they would cover the column headers.
+            Dim topo = If(TopItem Is Nothing, Integer.MinValue, TopItem.Bounds.Top)
+            For Each item As ListViewItem In Items.OfType(Of ListViewItem)().Where(Function(i) i.Bounds.Top >= topo)
                 For Each cell In item.CellControls
                     ' The first cell's control leaves the item's check box free.
                     If cell.Key = 0 Then
