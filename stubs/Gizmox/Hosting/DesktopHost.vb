@@ -14,7 +14,7 @@
 '   DesktopHost.Run(args)          Reads the configuration section <WebGUI> (WebGUIConfigurationHandler), shows
 '                                  the logon form and runs the message loop until the last window closes. An
 '                                  exception that an event handler throws shows its message in a notice window;
-'                                  the mouse wheel acts on the control under the pointer, and changes no combo.
+'                                  the mouse wheel acts on the control under the pointer, and changes no combo or number box.
 '   DesktopHost.Current            The host of the process (initialized with no arguments when first used).
 '   host.Session / host.Context    What forms reach as Session (SessionID, IsLoggedOn) and Context (IContext).
 '   host.HttpContext               The web context set on the thread that initialized the host.
