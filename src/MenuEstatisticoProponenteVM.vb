@@ -78,13 +78,13 @@ Public Class MenuEstatisticoProponenteVM
                 D.RemoveAll(Function(x) Not x.GetAnalysisData(True)(kvF.Key).Any)
                 If kvF.Key = "1de58a18-0f3b-41dc-bd10-334743058e94" Then
                     Dim _lIDUsers = Utilizadores.UtilizadorService.Get().
-                    Where(Function(X) X.Nome.StripAccents.ToUpper.Contains(kvF.Value.First.ToUpper)).
+                    Where(Function(X) X.Nome.StripAccents.ToUpper.Contains(kvF.Value.First.StripAccents.ToUpper)).
                     Select(Function(f) f.ID).
                     Distinct
                     ' An activity stays if its owner's ID belongs to a user whose accent-stripped
-                    ' name contains the term, or if its own NomeUtilizador contains it. The term
-                    ' is uppercased but not accent-stripped.
-                    D.RemoveAll(Function(x) Not _lIDUsers.Contains(x.IDUtilizador) AndAlso Not x.NomeUtilizador.StripAccents.ToUpper.Contains(kvF.Value.First.ToUpper))
+                    ' name contains the term, or if its own NomeUtilizador contains it. Case and
+                    ' accents are ignored on both sides.
+                    D.RemoveAll(Function(x) Not _lIDUsers.Contains(x.IDUtilizador) AndAlso Not x.NomeUtilizador.StripAccents.ToUpper.Contains(kvF.Value.First.StripAccents.ToUpper))
 
                 ElseIf kvF.Key = "61ac7ad0-a630-4eaf-880c-670ced8e4283" Then
 

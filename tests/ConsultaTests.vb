@@ -372,6 +372,7 @@ Public Class ConsultaTests
         Dim plano = NovoPlano()
         Dim museu = NovaAtividade(plano, "Visita ao museu", "Visita de estudo", EstadoAtivade.Avaliada, True)
         museu.Questionario(Grau) = Respostas("Atingidos")
+        museu.NomeUtilizador = "João Sá"
         AtividadeService.Save(museu)
         Dim feira = NovaAtividade(plano, "Feira do livro", "Exposição", EstadoAtivade.Avaliada, True)
         feira.Questionario(Grau) = Respostas("Superados")
@@ -392,6 +393,8 @@ Public Class ConsultaTests
         Dim j = Janela(Of JFiltrosProponentes)(host)
         Dim graus = Find(Of FlowLayoutPanel)(j, "Flow").Controls.OfType(Of ctrlFitroProponente)().Single(Function(c) CStr(c.Tag) = Grau)
         Caixas(graus).ForEach(Sub(c) c.Checked = (c.Text = "Atingidos"))
+        ' The proponent's name typed with its accents.
+        Find(Of TextBox)(j, "txtNomeProponente").Text = "joão"
         Find(Of Button)(j, "btExcel").PerformClick()
         host.DoEvents()
         Assert.Equal({"Visita ao museu"}, Valores(dg, Designacao))
