@@ -49,6 +49,8 @@ Namespace i9.endpoint
                 Dim i = dgChaves.Rows.Add(l.App.ToString(), l.Chave, l.Descricao, l.CriadaEm.ToString("dd/MM/yyyy HH:mm"))
                 dgChaves.Rows(i).Tag = l
             Next
+            ' Mono does not size the column again when the first row comes in.
+            dgChaves.AutoResizeColumn(dgChaves.Columns("Chave").Index, System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells)
         End Sub
 
         Private Sub Criar(sender As Object, e As EventArgs)
