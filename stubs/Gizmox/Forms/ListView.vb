@@ -59,6 +59,10 @@ Namespace Gizmox.WebGUI.Forms
         Protected Overrides Sub OnHandleCreated(e As EventArgs)
             MyBase.OnHandleCreated(e)
             _layoutTimer.Start()
+            ' Mono makes the list's window again when its border changes once it is shown (the house style's FixedSingle),
+            ' and makes the rows' window over the column headers' one: the stacking is set back once they are made.
+            If RecreatingHandle Then BeginInvoke(New SWF.MethodInvoker(
+                Sub() GetType(SWF.Control).GetMethod("UpdateChildrenZOrder", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Me, Nothing)))
         End Sub
 
         Protected Overrides Sub OnHandleDestroyed(e As EventArgs)
@@ -95,6 +99,8 @@ Namespace Gizmox.WebGUI.Forms
                 End If
             Next
             For Each c In _placed.Except(shown).ToList()
+                ' As in the browser, the focus does not stay on a control that leaves the page: the list takes it.
+                If c.ContainsFocus Then Focus()
                 Controls.Remove(c)
             Next
             _placed = shown

@@ -169,6 +169,8 @@ Namespace Gizmox.WebGUI.Hosting
 
         Friend Sub FormClosed(form As Forms.Form)
             _open.Remove(form)
+            ' As in the browser, the focus does not stay in a form that closes: the form now in front takes it.
+            If form.ContainsFocus AndAlso _open.Count > 0 Then _open.Last().Focus()
             If _open.Count = 0 AndAlso Not _switchPending AndAlso _loop IsNot Nothing Then _loop.ExitThread()
         End Sub
 
