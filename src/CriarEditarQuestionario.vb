@@ -288,9 +288,9 @@ Public Class CriarEditarQuestionario
             End Using
         Else
             Using j As New JInserirEditarPerguntaV2
+                j.PopulateForm(New Pergunta With {.ID = Guid.NewGuid.ToString, .PodeSerApagado = True, .OpcoesDeResposta = New List(Of OpcaoResposta)}, True, q)
                 AddHandler j.Grava, AddressOf Atualiza
                 j.ShowDialog()
-                j.PopulateForm(New Pergunta With {.ID = Guid.NewGuid.ToString, .PodeSerApagado = True, .OpcoesDeResposta = New List(Of OpcaoResposta)}, True, q)
             End Using
         End If
     End Sub
