@@ -221,7 +221,7 @@ Public Class DataList
 
         ' The lookup string must have the same shape AddSingleDate builds, "dd-mm-yyyy das HH:MM
         ' às HH:MM", or an existing row will not be recognised as a duplicate.
-        If existem.Contains(mskData.Text + " das " + mskInicio.Text + " às " + mskTermo.Text) Then
+        If existem.Contains(CDate(mskData.Text).To_ddmmyyyy_ZeroPadded + " das " + mskInicio.Text.Replace(" ", "0") + " às " + mskTermo.Text.Replace(" ", "0")) Then
             MyMsg.W("Data já existente na listagem.")
             Return
         End If
