@@ -35,8 +35,8 @@ Public Class DataListToRecover
             Dim dow As DayOfWeek = nDatum.DayOfWeek
             o.ValorText = nDatum.To_ddmmyyyy_ZeroPadded + getComplemento
             ctrl.Populate(o.ValorText)
-            ' Dates falling on a Friday or Sunday after the shift are marked red.
-            If dow = DayOfWeek.Sunday Or dow = DayOfWeek.Friday Then
+            ' Dates falling on a Saturday or Sunday after the shift are marked red.
+            If dow = DayOfWeek.Sunday Or dow = DayOfWeek.Saturday Then
                 ctrl.SetRed()
             End If
             AddHandler ctrl.RemoveData, AddressOf RemoveControl
