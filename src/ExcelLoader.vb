@@ -9,11 +9,16 @@ Public Class ExcelLoader
     ''' </summary>
     Public Shared Function GetDataTable(ByVal filePath As String) As DataTable
         Dim excelReader As Excel.IExcelDataReader
-        Dim fs As FileStream = File.Open(filePath, FileMode.Open, FileAccess.Read)
-        excelReader = Excel.ExcelReaderFactory.CreateBinaryReader(fs)
-        excelReader.IsFirstRowAsColumnNames = True
-        Dim ds As System.Data.DataSet = excelReader.AsDataSet()
-        excelReader.Close()
+        Dim ds As System.Data.DataSet
+        Using fs As FileStream = File.Open(filePath, FileMode.Open, FileAccess.Read)
+            excelReader = Excel.ExcelReaderFactory.CreateBinaryReader(fs)
+            Try
+                excelReader.IsFirstRowAsColumnNames = True
+                ds = excelReader.AsDataSet()
+            Finally
+                excelReader.Close()
+            End Try
+        End Using
         Return ds.Tables(0)
     End Function
     ''' <summary>
@@ -21,11 +26,16 @@ Public Class ExcelLoader
     ''' </summary>
     Public Shared Function GetDataTableXLSX(ByVal filePath As String) As DataTable
         Dim excelReader As Excel.IExcelDataReader
-        Dim fs As FileStream = File.Open(filePath, FileMode.Open, FileAccess.Read)
-        excelReader = Excel.ExcelReaderFactory.CreateOpenXmlReader(fs)
-        excelReader.IsFirstRowAsColumnNames = True
-        Dim ds As System.Data.DataSet = excelReader.AsDataSet()
-        excelReader.Close()
+        Dim ds As System.Data.DataSet
+        Using fs As FileStream = File.Open(filePath, FileMode.Open, FileAccess.Read)
+            excelReader = Excel.ExcelReaderFactory.CreateOpenXmlReader(fs)
+            Try
+                excelReader.IsFirstRowAsColumnNames = True
+                ds = excelReader.AsDataSet()
+            Finally
+                excelReader.Close()
+            End Try
+        End Using
         Return ds.Tables(0)
     End Function
 End Class
