@@ -98,7 +98,7 @@ Public Class ExpExcel
 
                         ' For students only the first answer per question is counted. For other
                         ' participants every answer is counted.
-                        allRespostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(x) x.Alunos).Select(Function(x) x.Respostas.Try(pergunta.ID, New List(Of PerguntaComRespostas.Resposta)).First).ToList())
+                        allRespostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(x) x.Alunos).Select(Function(x) x.Respostas.Try(pergunta.ID, New List(Of PerguntaComRespostas.Resposta)).FirstOrDefault).Where(Function(x) x IsNot Nothing).ToList())
                         allRespostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(x) x.NaoAlunos).SelectMany(Function(x) x.Respostas.Try(pergunta.ID, New List(Of PerguntaComRespostas.Resposta))).ToList())
 
                         ' There is one row per distinct ID and text pair, but the count matches on
