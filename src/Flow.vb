@@ -83,7 +83,7 @@ Partial Public Class Flow
             c.Tag = oldA.ID
             c.Populate(oldA.NomeReduzido, lOpcoes, lRespostas)
             Me.PATurmas.Controls.Add(c)
-            c.Dock = DockStyle.Fill
+            c.Dock = DockStyle.Left
             ' VB string comparison treats Nothing as equal to "", so an unset IDAssociacao also
             ' leaves the classes editable. This matches SouSoDeLeitura, which reports read-only
             ' only for a non-empty value.
@@ -133,7 +133,7 @@ Partial Public Class Flow
             c.Tag = oldA.ID
             c.Populate(oldA.NomeReduzido, lOpcoes2, lRespostas)
             Me.PATurmas.Controls.Add(c)
-            c.Dock = DockStyle.Fill
+            c.Dock = DockStyle.Left
             c.Enabled = p.IDAssociacao = ""
 
         Next
