@@ -56,8 +56,9 @@ Public Class GenerateAvalParticipantes
                 ' Decoding the bytes as an image first means unreadable logo data throws before
                 ' ImagemCabecalho is set. The empty Catch then lets the report go out with no
                 ' header image. A missing logo record is swallowed the same way.
-                Dim logotipo1 = System.Drawing.Image.FromStream(New MemoryStream(logoEscola.Conteudo))
-                layout.ImagemCabecalho = logoEscola.Conteudo
+                Using logotipo1 = System.Drawing.Image.FromStream(New MemoryStream(logoEscola.Conteudo))
+                    layout.ImagemCabecalho = logoEscola.Conteudo
+                End Using
             End If
         Catch ex As Exception
         End Try
@@ -157,8 +158,9 @@ Public Class GenerateAvalParticipantes
 
             Try
                 If logoEscola.Conteudo IsNot Nothing Then
-                    Dim logotipo1 = System.Drawing.Image.FromStream(New MemoryStream(logoEscola.Conteudo))
-                    layout.ImagemCabecalho = logoEscola.Conteudo
+                    Using logotipo1 = System.Drawing.Image.FromStream(New MemoryStream(logoEscola.Conteudo))
+                        layout.ImagemCabecalho = logoEscola.Conteudo
+                    End Using
                 End If
             Catch ex As Exception
             End Try
@@ -272,10 +274,10 @@ Public Class GenerateAvalParticipantes
     End Function
 
     Private Function TrataRespostasOpcoes(q As Pergunta, respostas As List(Of StudentResponse), respostasOutros As List(Of AvaliacaoParticipanteNaoAluno)) As Dictionary(Of String, String)
-        ' Only each respondent's first answer to q is counted. Respondents with no answer yield
-        ' Nothing, and the next line removes those.
-        Dim respostasAlunos As List(Of PerguntaComRespostas.Resposta) = respostas.Select(Function(x) x.Respostas.Try(q.ID, New List(Of PerguntaComRespostas.Resposta)()).FirstOrDefault()).ToList()
-        respostasAlunos.AddRange(respostasOutros.Select(Function(x) x.Respostas.Try(q.ID, New List(Of PerguntaComRespostas.Resposta)()).FirstOrDefault()).ToList())
+        ' Every answer each respondent gave to q is counted. Respondents with no answer add
+        ' nothing, and the next line removes any Nothing entries.
+        Dim respostasAlunos As List(Of PerguntaComRespostas.Resposta) = respostas.SelectMany(Function(x) x.Respostas.Try(q.ID, New List(Of PerguntaComRespostas.Resposta)())).ToList()
+        respostasAlunos.AddRange(respostasOutros.SelectMany(Function(x) x.Respostas.Try(q.ID, New List(Of PerguntaComRespostas.Resposta)())).ToList())
 
         respostasAlunos.RemoveAll(Function(x) x Is Nothing)
         Dim dicResp As Dictionary(Of String, String) = New Dictionary(Of String, String)()
