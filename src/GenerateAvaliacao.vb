@@ -183,9 +183,9 @@ Public Class GenerateAvaliacao
 
         Next
 
-        ' ext is set only inside the loop. When no activity is Avaliada, or tipo is not PDF, Word
-        ' or Excel, ext stays "" and the zip branch runs with an empty list.
-        If ext = ".pdf" Then
+        ' ext is set only inside the loop. When no activity is Avaliada for Word or Excel, or tipo
+        ' is not PDF, Word or Excel, ext stays "" and the zip branch runs with an empty list.
+        If tipo = ImpressoesHelper.TipoDoc.PDF Then
             Return rb.Export(ImpressoesHelper.TipoDoc.PDF)
         Else
             Return Zip.CompressAll(cons_relat, ext)
