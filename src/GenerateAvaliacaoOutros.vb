@@ -137,7 +137,7 @@ Public Class GenerateAvaliacaoOutros
 
         Next
         atv.Questionario = ddd
-        Return Build(atv, tipo)
+        Return New GenerateAvaliacao().Build(atv, tipo)
 
     End Function
     ''' <summary>
