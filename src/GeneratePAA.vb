@@ -11,8 +11,8 @@ Partial Public Class GeneratePAA
     Private observacoesGraficos As PAAServices.Impressao.Textos
 
     ''' <summary>
-    ''' Set only by the overload that receives a ready list, and nothing here sets it back. Every
-    ''' later build on the same instance therefore also omits observations and zero-count overview
+    ''' Set to True by the overload that receives a ready list and back to False by the year-only
+    ''' overload. While it is True, builds omit observations and zero-count overview
     ''' rows.
     ''' </summary>
     Private fromTurma As Boolean = False
@@ -20,11 +20,12 @@ Partial Public Class GeneratePAA
     Private universoEscolar As List(Of PAAServices.Turmas.Turma)
 
     ''' <summary>
-    ''' Loads every activity of the year and leaves fromTurma as it is.
+    ''' Loads every activity of the year and sets fromTurma to False.
     ''' </summary>
     Public Function Build(ano As Integer, tipo As ImpressoesHelper.TipoDoc, filtragemDados As TipoDadosRelatorioPAA, textos As Boolean, organizacao As OrganizacaoRelatorioPAA, periodo As Periodo) As Byte()
         'Atribuir Datasource principal
         lMainDataSource = PAAServices.Atividades.AtividadeService.GetAllDataImpressaoPAA(ano, True)
+        fromTurma = False
         Return BuildReportMainStucture(ano, tipo, filtragemDados, textos, organizacao, periodo)
     End Function
 
