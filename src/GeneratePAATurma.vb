@@ -26,6 +26,9 @@ Public Class GeneratePAATurma
         Dim turma = PAAServices.Turmas.TurmaService.Get(idTurma, aplicacao)
 
         For Each atividade In aux
+            If turma Is Nothing Then
+                Exit For
+            End If
             ' An empty grade or class list means no restriction. An activity is kept only if
             ' it passes every non-empty list.
             If atividade.Anos().Any() Then
@@ -61,7 +64,7 @@ Public Class GeneratePAATurma
             End If
         End If
 
-        Return New GeneratePAA().Build(atividades, ano, tipo, filtragemDados, False, organizacao, periodo)
+        Return New GeneratePAA().Build(atividades, ano, tipo, filtragemDados, textos, organizacao, periodo)
     End Function
 
 End Class
