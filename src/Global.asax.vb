@@ -121,7 +121,7 @@ Public Class Global_asax
 
     Private Sub SignOutIfSessionExpiredButAuthorizationDidnt()
         Dim current = System.Web.HttpContext.Current
-        If TypeOf current.Handler Is IRequiresSessionState AndAlso TypeOf current.Handler Is IReadOnlySessionState Then
+        If TypeOf current.Handler Is IRequiresSessionState OrElse TypeOf current.Handler Is IReadOnlySessionState Then
             Dim c = Request.Cookies(FormsAuthentication.FormsCookieName)
             If Not c Is Nothing AndAlso Not FormsAuthentication.Decrypt(c.Value).Expired AndAlso Session("MyUserLoggedOff") Is Nothing Then
                 FormsAuthentication.SignOut()
@@ -143,7 +143,7 @@ Public Class Global_asax
         Try
             ' Schemas are changed only when the login 'trunca' exists. Otherwise nothing is
             ' altered.
-            If SQL.Q(InovarMais.Core.Shared.BdItem.Ident, "SELECT id FROM user WHERE login='trunca'").Rows.Count > 0 Then
+            If SQL.Q(InovarMais.Core.Shared.BdItem.Ident, "SELECT id FROM [user] WHERE login='trunca'").Rows.Count > 0 Then
                 SQL.X(InovarMais.Core.Shared.BdItem.Ident, "ALTER USER trunca WITH DEFAULT_SCHEMA = dbo;", SQL.EmptyParam)
             Else
                 Exit Sub
