@@ -9,20 +9,23 @@ Public Class HardwareInfoUtil
         Try
             Dim query As New SelectQuery("Win32_ComputerSystem")
             Dim scope As New ManagementScope("\\" + Environment.MachineName + "\root\CIMV2")
-            Dim searcher As New ManagementObjectSearcher(scope, query)
+            Using searcher As New ManagementObjectSearcher(scope, query)
 
             query = New SelectQuery("Win32_OperatingSystem")
             searcher.Query = query
 
             ' Each instance overwrites the fields, so the last one wins; with no results, memInfo
             ' keeps its initial values.
-            For Each process As ManagementObject In searcher.[Get]()
+            Using results As ManagementObjectCollection = searcher.[Get]()
+            For Each process As ManagementObject In results
 
                 memInfo.TotalPhysicalMemoryInKilobytes = CLng(process.Properties("TotalVisibleMemorySize").Value)
                 memInfo.FreePhysicalMemoryInKilobytes = CLng(process.Properties("FreePhysicalMemory").Value)
                 memInfo.FreeVirtualMemoryInKilobytes = CLng(process.Properties("FreeVirtualMemory").Value)
                 memInfo.TotalVirtualMemorySizeInKilobytes = CLng(process.Properties("TotalVirtualMemorySize").Value)
             Next
+            End Using
+            End Using
 
         Catch
         End Try
@@ -36,12 +39,15 @@ Public Class HardwareInfoUtil
 
         Try
             Dim cmd As String = "SELECT Caption FROM Win32_OperatingSystem"
-            Dim search As ManagementObjectSearcher = New ManagementObjectSearcher(cmd)
-            For Each info As ManagementBaseObject In search.Get()
+            Using search As ManagementObjectSearcher = New ManagementObjectSearcher(cmd)
+            Using results As ManagementObjectCollection = search.Get()
+            For Each info As ManagementBaseObject In results
                 If info("Caption") IsNot Nothing Then
                     sRetorno = CStr(info("Caption"))
                 End If
             Next
+            End Using
+            End Using
 
         Catch ex As Exception
 
