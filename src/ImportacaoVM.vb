@@ -120,8 +120,9 @@ Public Class ImportacaoVM
                 Dim turmaTxt = t.Item2
                 Dim escolaTxt = t.Item3
 
-                ' Ano must be numeric text, since CInt throws otherwise.
-                Dim level = lAllAnos.Find(Function(x) x.ID = CInt(anoTxt.Trim))
+                ' Ano that is not numeric text yields no level and is reported below.
+                Dim anoNum As Integer
+                Dim level = If(Integer.TryParse(anoTxt, anoNum), lAllAnos.Find(Function(x) x.ID = anoNum), Nothing)
 
                 If level Is Nothing Then
 
@@ -129,8 +130,8 @@ Public Class ImportacaoVM
 
                 Else
 
-                    ' An existing class matches on name and level only, not on school.
-                    Dim agoraXeTurma = lTurmas.Find(Function(x) x.Nome = turmaTxt And x.Ano.ID = level.ID)
+                    ' An existing class matches on name, level and school.
+                    Dim agoraXeTurma = lTurmas.Find(Function(x) x.Nome = turmaTxt And x.Ano.ID = level.ID AndAlso x.Escola IsNot Nothing AndAlso x.Escola.Nome.ToUpper.Trim = escolaTxt.ToUpper.Trim)
 
                     If agoraXeTurma Is Nothing Then
 

@@ -410,7 +410,8 @@ Public Class ConfiguracoesTests
                     Assert.Equal("AnoLetivo", folha.GetRow(0).GetCell(0).StringCellValue)
                     Dim dados = {({"2025", CStr(nivel.ID), "A", "Escola Importada", "501", "Ana Aluna"}),
                                  ({"2025", CStr(nivel.ID), "A", "Escola Importada", "502", "Rui Aluno"}),
-                                 ({"2025", "999", "Z", "Escola Importada", "503", "Sem Ano"})}
+                                 ({"2025", "999", "Z", "Escola Importada", "503", "Sem Ano"}),
+                                 ({"2025", "sétimo", "S", "Escola Importada", "504", "Ano Escrito"})}
                     For i = 0 To dados.Length - 1
                         Dim r = folha.CreateRow(i + 1)
                         For c = 0 To 5
@@ -426,7 +427,7 @@ Public Class ConfiguracoesTests
                 j.Close()
             End Sub)
 
-        Assert.Contains(Messages(host), Function(m) m.Contains("A turma 'Z' tem um ano '999' inválido;"))
+        Assert.Contains(Messages(host), Function(m) m.Contains("A turma 'Z' tem um ano '999' inválido;") AndAlso m.Contains("A turma 'S' tem um ano 'sétimo' inválido;"))
         Assert.Contains(PAAServices.AnosLetivos.AnoLetivoService.Get(), Function(a) a.AnoLetivoInteiro = 2025)
         Dim turma = PAAServices.Turmas.TurmaService.Get(2025).Single()
         Assert.Equal("A", turma.Nome)
