@@ -125,8 +125,8 @@ Partial Public Class Inicial
 
 
     Private Sub DisposeFlow()
-        PNLWrap.Controls.Clear()
         PNLWrap.DisposeChildren
+        PNLWrap.Controls.Clear()
     End Sub
 
     Private Sub CheckPopulateMenus(menu As MenusList)
