@@ -169,6 +169,10 @@ Public Class JAddGraficoPublicacoes
             msg &= "Não introduziu um título." & vbNewLine
         End If
 
+        If cmbQuestionario.SelectedValue Is Nothing OrElse cmbQuestionario.SelectedValue = "0" Then
+            msg &= "Não selecionou um questionário." & vbNewLine
+        End If
+
         If cmb1Serie.SelectedValue Is Nothing OrElse cmb1Serie.SelectedValue = "" Then
             msg &= "Não selecionou uma série."
         End If
