@@ -88,7 +88,7 @@ Public Class JConfigPeriodos
       End If
 
       ' Names are compared in upper case, so "1º Período" and "1º período" count as a repeat.
-      If ps.Count <> (From x In ps Select x.Designacao.ToUpper).Distinct.Count Then
+      If ps.Count <> (From x In ps Select If(x.Designacao, String.Empty).ToUpper).Distinct.Count Then
          l.Add("Existem designações de períodos repetidas.")
       End If
 
