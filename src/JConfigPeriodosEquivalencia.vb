@@ -10,7 +10,7 @@ Public Class JConfigPeriodosEquivalencia
 		myAnoLetivo = anoLetivo
 		myAct = actEq
 
-		dgtMomento.ReadOnly = AppSession.temAluno
+		dgtMomento.ReadOnly = True
 
 		DG.Clear()
 		For Each item In Momentos.MomentosService.Get(myAnoLetivo - 1)
