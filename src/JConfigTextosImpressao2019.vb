@@ -29,6 +29,7 @@ Public Class JConfigTextosImpressao2019
         PAWarning.BackgroundImageLayout = Gizmox.WebGUI.Forms.ImageLayout.Center
         PreencheDG(Me.myTipo.GetDescription)
 
+        myTag = Nothing
         txt.Enabled = False
     End Sub
     Private Sub PreencheMomentos ()
@@ -123,6 +124,7 @@ Public Class JConfigTextosImpressao2019
             nextRowIndex = DG.currentRow.Index + 1
         End If
         DG_CellClick(dg, New Gizmox.WebGUI.Forms.DataGridViewCellEventArgs(0, nextRowIndex))
+        lastClickedRow = DG.currentRow.Index
 
         PAAServices.Impressao.TextosServices.Save(textos)
     End Sub
