@@ -36,16 +36,16 @@ Public Class JConfigurarAbreviaturas
         ' Header cells report row index -1.
         If e.RowIndex < 0 Then Exit Sub
 
-        ' This assumes the changed cell lies in the current row.
-        Dim tag As cTag = DG.CurrentRow.Tag
+        ' The changed cell's row is taken from the event's row index.
+        Dim tag As cTag = DG.Rows(e.RowIndex).Tag
 
         Select Case e.ColumnIndex
             Case dgtAbreviatura.Index
-                tag.abreviatura.Designacao = DG.CurrentRow.Cells(dgtAbreviatura.Name).Value
+                tag.abreviatura.Designacao = DG.Rows(e.RowIndex).Cells(dgtAbreviatura.Name).Value
             Case dgtTooltip.Index
                 ' The help text is stored on the question itself, so the questionnaire update
                 ' saves it, not the abbreviation save.
-                tag.pergunta.ToolTip = DG.CurrentRow.Cells(dgtTooltip.Name).Value
+                tag.pergunta.ToolTip = DG.Rows(e.RowIndex).Cells(dgtTooltip.Name).Value
         End Select
     End Sub
 
