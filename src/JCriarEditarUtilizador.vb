@@ -104,6 +104,7 @@ Public Class JCriarEditarUtilizador
 
                     If cUser.UserName <> txtLogin.Text.Trim() Then
                         MB.ChangeLogin(cUser.UserName, txtLogin.Text.Trim())
+                        cUser = Membership.GetUser(txtLogin.Text.Trim())
                     End If
 
                     cUser.Email = txtEmail.Text
