@@ -4,11 +4,14 @@ Imports PAAServices
 
 Public Class JEquipas
 
+	Private eqAtual As Equipas.Equipa
+
 	Private Sub DG_CellClick(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DG.CellClick
 		Dim eq As Equipas.Equipa = DG.CurrentRow.Tag
-		' The user grid is rebuilt from the team's stored list, so ticks not yet saved for the
-		' previous team are lost.
-		PreencheUtilizadores(eq.lUtilizadores)
+		' The user grid is rebuilt from the team's stored list when another team is selected, so
+		' ticks not yet saved for the previous team are lost.
+		If eq IsNot eqAtual Then PreencheUtilizadores(eq.lUtilizadores)
+		eqAtual = eq
 		If e.ColumnIndex = dgtApagar.Index Then
 			MyMsg.YN("Deseja apagar a equipa selecionada?", AddressOf Apagar)
 		End If
