@@ -137,6 +137,7 @@ Public Class JGerirAnosLetivos
         DGVAnoLetivo.Rows.Add(ano.AnoLetivoTexto)
         'Associar Tag
         DGVAnoLetivo.LastRow.Tag = ano
+        DGVAnoLetivo.LastRow.Cells(funRecuperar.Name).Value = New IconResourceHandle("")
         ' Keeps the list in step with the grid, so the next click computes Max + 1 from this year
         ' without reloading.
         lanosLetivos.Add(ano)
