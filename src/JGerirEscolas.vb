@@ -58,8 +58,8 @@ Public Class JGerirEscolas
                 ' Hidden inactive schools stay in lescolas, so Guardar still saves them.
                 If ckbMostrarAtivos.Checked And esc.Inativa Then Continue For
                 Dim idCoordenador = esc.idCoordenador
-                ' Only the shown cell becomes 0. The school keeps its stored id until any cell in
-                ' the row is edited, because the handler then writes this 0 back.
+                ' Only the shown cell becomes 0. The school keeps its stored id unless the
+                ' coordinator cell itself is edited.
                 If listaUtilizadores.Contains(esc.idCoordenador) = False Then idCoordenador = 0
                 DGVEscolas.Rows.Add(Not esc.Inativa, esc.Sigla, esc.Nome, idCoordenador)
                 UiExtensions.LastRow(DGVEscolas).Tag = esc
@@ -72,7 +72,7 @@ Public Class JGerirEscolas
     End Sub
 
     Private Sub DGVEscolas_CellClick(ByVal sender As Object, ByVal e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DGVEscolas.CellClick
-        If e.ColumnIndex = dgtApagar.Index Then
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex = dgtApagar.Index Then
             Dim esc = TryCast(DGVEscolas.CurrentRow.Tag, Escolas.Escola)
             ' A school in use is not deleted directly. Its classes must first move to another
             ' school.
@@ -120,11 +120,12 @@ Public Class JGerirEscolas
 
         Dim esc = TryCast(row.Tag, Escolas.Escola)
 
-        ' Any single cell edit copies all four cells back into the school that owns the row.
+        ' Any single cell edit copies the active, name and acronym cells back into the school that
+        ' owns the row; the coordinator cell is copied only when it is the cell edited.
         esc.Inativa = Not CBool(row.Cells(dgtAtivo.Index).Value)
         esc.Nome = CStr(row.Cells(DGCNome.Index).Value)
         esc.Sigla = CStr(row.Cells(DGCSigla.Index).Value)
-        esc.idCoordenador = CInt(row.Cells(dgtCoordenador.Index).Value)
+        If e.ColumnIndex = dgtCoordenador.Index Then esc.idCoordenador = CInt(row.Cells(dgtCoordenador.Index).Value)
 
     End Sub
 

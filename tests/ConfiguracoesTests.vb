@@ -353,7 +353,9 @@ Public Class ConfiguracoesTests
     Public Sub SchoolsAreManagedAndASchoolInUseIsTransferred()
         Dim host As DesktopHost = Nothing
         FreshProgramWithUser("gestora", "Segredo#1", Perfil.Gestor)
-        Dim velha = PAAServices.Escolas.EscolaService.Save(New PAAServices.Escolas.Escola With {.Nome = "Escola Velha", .Sigla = "EV"})
+        ' Its coordinator has no profile, so the grid shows none.
+        Dim coordenador = CreateUser("coordenador", "Segredo#1")
+        Dim velha = PAAServices.Escolas.EscolaService.Save(New PAAServices.Escolas.Escola With {.Nome = "Escola Velha", .Sigla = "EV", .idCoordenador = coordenador})
         Dim nivel = PAAServices.Anos.Level.All.First()
         PAAServices.Turmas.TurmaService.Save(New PAAServices.Turmas.Turma With {.AnoLetivo = AnoLetivo, .Ano = nivel, .Nome = "A", .Escola = velha,
                                                                                  .Alunos = New List(Of PAAServices.Turmas.AlunoNaTurma)})
@@ -366,10 +368,12 @@ Public Class ConfiguracoesTests
         Clicar(j, "btnAdicionar")
         dg.Rows(0).Cells("DGCSigla").Value = "EN"
         dg.Rows(0).Cells("DGCNome").Value = "Escola Nova"
+        Linha(dg, "DGCNome", "Escola Velha").Cells("DGCSigla").Value = "EVE"
         Clicar(j, "btnGuardar")
         host.DoEvents()
         Dim nova = PAAServices.Escolas.EscolaService.Get().Single(Function(e) e.Nome = "Escola Nova")
         Assert.Equal("EN", nova.Sigla)
+        Assert.Equal(coordenador, PAAServices.Escolas.EscolaService.Get().Single(Function(e) e.Sigla = "EVE").idCoordenador)
 
         ' The old school holds a class: deleting it moves the class to the new school.
         Clicar(menu, "btnEscolas")
