@@ -60,7 +60,7 @@ Public Class JImportarDocente
                     Me.Email = "no.email@nowhere.com"
                 End If
 
-                Me.OK = ValidLogin(login, nif) 'repetido
+                Me.OK = ValidLogin(Me.Login, nif) 'repetido
 
 
             End If
