@@ -98,7 +98,7 @@ Public Class JImpressoes
     Private Sub btExAvaliacao_Click(sender As Object, e As EventArgs) Handles btExAvaliacao.Click
         Dim doc As New GenerateAvaliacao
         If ckbTodas.Checked Then
-            Me.SendFile(doc.Build(lAtv, ImpressoesHelper.TipoDoc.Excel), "Avaliacoes.zip", DownloadContentType.Excel)
+            Me.SendFile(doc.Build(lAtv, ImpressoesHelper.TipoDoc.Excel), "Avaliacoes.zip", DownloadContentType.Zip)
         Else
             Me.SendFile(doc.Build(atv, ImpressoesHelper.TipoDoc.Excel), "Avaliacao.xlsx", DownloadContentType.Excel)
         End If
@@ -164,7 +164,7 @@ Public Class JImpressoes
                 MyMsg.W("Não existem dados a imprimir.")
                 Exit Sub
             End If
-            Me.SendFile(aux, "AvaliacoesOutros.zip", DownloadContentType.Excel)
+            Me.SendFile(aux, "AvaliacoesOutros.zip", DownloadContentType.Zip)
         Else
             Dim aux() As Byte = doc.Build(atv, ImpressoesHelper.TipoDoc.Excel)
             If aux Is Nothing Then
