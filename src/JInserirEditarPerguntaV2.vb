@@ -93,6 +93,8 @@ Public Class JInserirEditarPerguntaV2
         cmbPergunta = Me.myQuestionario.Perguntas.Find(Function(x) x.ID = idPergunta)
 
         DGResposta.Clear()
+        Me.DGResposta.Tag = Nothing
+        Me.DGPergunta.Tag = Nothing
         Me.xpandPergunta.Text = "Selecione uma pergunta!"
         Me.ToolTip1.SetToolTip(Me.xpandPergunta, Me.xpandPergunta.Text)
         If cmbPergunta IsNot Nothing Then
@@ -275,8 +277,8 @@ Public Class JInserirEditarPerguntaV2
             For Each ro As DataGridViewRow In DGResposta.Rows
                 If ro.Index <> e.RowIndex Then ro.Cells(Me.ckbResposta.Index).Value = False
             Next
-            ' The Tag holds the option text that Save writes to LigacaoRepostaPergunta.
-            Me.DGResposta.Tag = DGResposta.Rows(e.RowIndex).Cells(Me.dgtResposta.Index).Value
+            ' The Tag holds the checked option text that Save writes to LigacaoRepostaPergunta.
+            Me.DGResposta.Tag = If(isCheck, DGResposta.Rows(e.RowIndex).Cells(Me.dgtResposta.Index).Value, Nothing)
             If isCheck Then
                 xpandRespostas.Text = CStr(DGResposta.Rows(e.RowIndex).Cells(Me.dgtResposta.Index).Value).Trim
                 Me.ToolTip1.SetToolTip(xpandRespostas, xpandRespostas.Text)
