@@ -46,6 +46,17 @@ Public Class JMotivos
     Dim lMsgs As New List(Of String)
     lLogs = New List(Of Log)
 
+    For Each row As DataGridViewRow In DG.Rows
+      If DirectCast(row.Tag, MotivoCancelamento).IsNew AndAlso String.IsNullOrWhiteSpace(CStr(row.Cells(dgtMotivo.Index).Value)) Then
+        lMsgs.Add("Existem motivos novos sem texto. Preencha o texto antes de guardar.")
+        Exit For
+      End If
+    Next
+    If lMsgs.Any Then
+      MyMsg.W(String.Join(Environment.NewLine, lMsgs))
+      Return
+    End If
+
     Dim logKeyAdd = LogHelper.BuildKey(LogId.MenuMotivosLog, LogId.AdicionarMotivosLog)
     Dim logKeyRemove = LogHelper.BuildKey(LogId.MenuMotivosLog, LogId.RemoverMotivosLog)
     Dim logKeyEdit = LogHelper.BuildKey(LogId.MenuMotivosLog, LogId.AlterarMotivosLog)
