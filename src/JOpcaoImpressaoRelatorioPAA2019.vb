@@ -31,13 +31,14 @@ Public Class JOpcaoImpressaoRelatorioPAA2019
         ' Read before Close and Dispose below; 0 is the "Global" row, any other value is a moment
         ' Id.
         Dim p As Integer = cmbIntervalo.SelectedValue
+        Dim comTextos As Boolean = Me.ckbTextos.Checked
 
         Me.Close()
         Me.Dispose()
 
         ' Raised last, after the dialog is closed; handlers get only the values captured above,
         ' not the controls.
-        RaiseEvent Imprime(opcao, TipoDoc.PDF, Me.ckbTextos.Checked, organizacao, p)
+        RaiseEvent Imprime(opcao, TipoDoc.PDF, comTextos, organizacao, p)
     End Sub
 
     Private Sub btDoc_Click(sender As Object, e As EventArgs) Handles btDoc.Click
@@ -50,11 +51,12 @@ Public Class JOpcaoImpressaoRelatorioPAA2019
         If rbtCategoria.Checked Then organizacao = OrganizacaoRelatorioPAA.CategoriaModalidade
         If rbtEstrutura.Checked Then organizacao = OrganizacaoRelatorioPAA.EstruturaArea
         Dim p As Integer = cmbIntervalo.SelectedValue
+        Dim comTextos As Boolean = ckbTextos.Checked
 
         Me.Close()
         Me.Dispose()
 
-        RaiseEvent Imprime(opcao, TipoDoc.Word, Me.ckbTextos.Checked, organizacao, p)
+        RaiseEvent Imprime(opcao, TipoDoc.Word, comTextos, organizacao, p)
     End Sub
 
     Private Sub rbtAltura_CheckedChanged(sender As Object, e As EventArgs) Handles rbtAltura.CheckedChanged
