@@ -54,7 +54,7 @@ Public Class JPreencherQuestionarioDinamizador
 
             ' Option lists are filled for active questions here, before the loop below builds
             ' controls from OpcoesDeResposta.
-            McqR.Perguntas.Where(Function(x) x.Ativo AndAlso x.ID = AutoAvaliacao.CalendarizacaoDaAtividade).ToList().ForEach(Sub(x) x.OpcoesDeResposta = Utils.Periodos(UserSession.Get().AnoLetivo))
+            McqR.Perguntas.Where(Function(x) x.Ativo AndAlso x.ID = AutoAvaliacao.CalendarizacaoDaAtividade).ToList().ForEach(Sub(x) x.OpcoesDeResposta = Utils.Periodos(atividade.AnoLetivo))
 
             McqR.Perguntas.Where(Function(x) x.Ativo AndAlso x.ID = AutoAvaliacao.ObjetivosDoProjetoEducativo).ToList.ForEach(Sub(x) x.OpcoesDeResposta = (From obj In PlanoAnualService.Get(atividade.IDPlanoAnual).Objetivos Select New OpcaoResposta() With {.ID = obj.Sigla, .Valor = obj.Descricao}).ToList())
             McqR.Perguntas.Where(Function(x) x.Ativo AndAlso x.ID = AutoAvaliacao.AnosDeEscolaridade).ToList.ForEach(Sub(x) x.OpcoesDeResposta = Utils.GetAnosComoResposta())
