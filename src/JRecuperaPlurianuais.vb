@@ -43,6 +43,7 @@ Public Class JRecuperaPlurianuais
                 turmas = String.Join("; ", a.Turmas.Select(Function(x) x.Ano.NomeReduzido & " " & x.Nome))
 
                 If a.Alunos.Count > 0 Then
+                    If turmas.Length > 0 Then turmas += "; "
                     turmas += String.Join("; ", a.Alunos)
                 End If
 
@@ -90,6 +91,7 @@ Public Class JRecuperaPlurianuais
 
             For Each a As Object In LV.Items
                 TryCast(TryCast(a, ListViewPanelItem).Panel, ctrlRecuperacaoAtividade).Visible = False
+                CType(a, ListViewItem).Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
             Next
 
             ctrAtividade.Visible = visible
