@@ -37,10 +37,10 @@ Public Class JRedacaoPAA2019
     End Sub
 
     Private Sub cmbSeccao_SelectedValueChanged(sender As Object, e As EventArgs)
+        Dim pendentes As Boolean = changesToSave
         If _textObject IsNot Nothing Then
             _textObject.TituloText = txtNomeArea.Text
             _textObject.TextoText = txtTexto.Text
-            changesToSave = True
         End If
         If cmbSeccao.SelectedValue < 1 Then
             txtNomeArea.Text = ""
@@ -48,6 +48,7 @@ Public Class JRedacaoPAA2019
             txtNomeArea.Enabled = False
             txtTexto.Enabled = False
             _textObject = Nothing
+            changesToSave = pendentes
             Exit Sub
         End If
 
@@ -65,6 +66,7 @@ Public Class JRedacaoPAA2019
 
         txtNomeArea.Text = _textObject.TituloText
         txtTexto.Text = _textObject.TextoText
+        changesToSave = pendentes
         txtNomeArea.Enabled = True
         txtTexto.Enabled = True
     End Sub
