@@ -110,6 +110,10 @@ Public Class JSelecionarObjetivosProjeetoEducativo
     End Sub
 
     Private Sub Delete(ob As PAAServices.PlanosAnuais.ObjetivoPlanoAnual)
+        objectivos.Clear()
+        For Each it As ListViewItem In LV.Items
+            objectivos.Add(CType(it.Tag, ObjetivoPlanoAnual))
+        Next
         objectivos.Remove(ob)
         ' Rebuilds every row from the list so that the drag targets match the remaining rows.
         PreencheLV()
@@ -145,5 +149,9 @@ Public Class JSelecionarObjetivosProjeetoEducativo
         }
         objectivos.Add(p)
         AddRow(p)
+        For Each it As ListViewItem In LV.Items
+            it.DragTargets = listaItems.ToArray()
+            it.ExcludedDragTargets = New Component() {it}
+        Next
     End Sub
 End Class
