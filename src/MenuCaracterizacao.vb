@@ -157,10 +157,9 @@ Public Class MenuCaracterizacao
 
         If respostas.Any Then
 
-            ' Rows are distinct by ID and text pair, while the count below matches on text alone.
-            Dim dist = From x In respostas
-                       Select x.ID, x.ValorText
-                       Distinct
+            ' Rows are distinct by text, matching the count below, which also matches on text alone.
+            Dim dist = From v In respostas.Select(Function(x) x.ValorText).Distinct()
+                       Select New With {.ValorText = v}
 
             Dim valores = 0
             Dim multiplos = 0
