@@ -262,7 +262,7 @@ Partial Public Class MenuEstatistico
         ' Example: Width 1000 gives completeWidth 930, or 895 with the fixed 35 px column visible.
         ' With 4 counted columns colw is 223.75, floor is 223 and mod100 is CInt(0.75 * 4) = 3.
         ' The first column gets 226 and the others 223, adding back up to 895.
-        Dim colw = completeWidth / collCount
+        Dim colw = If(collCount = 0, 0.0, completeWidth / collCount)
 
         Dim floor = Math.Floor(colw)
         Dim mod100 = CInt((colw - floor) * collCount)

@@ -245,10 +245,21 @@ Public Class ConsultaTests
         Assert.False(Find(Of DataGridView)(menu, "DG").Columns(AnalysisEstado).Visible)
         Assert.False(Find(Of ComboBox)(menu, AnalysisEstado).Visible)
         host.Session.IsLoggedOn = False
-        Entra("outra", Perfil.Consulta)
+        host = Entra("outra", Perfil.Consulta)
         menu = Mostra(New MenuAnalisePropostas())
         menu.Populate()
         Assert.True(Find(Of DataGridView)(menu, "DG").Columns(AnalysisEstado).Visible)
+
+        ' With every column unticked the screen still opens.
+        Find(Of Button)(menu, "btnConfigurarColunas").PerformClick()
+        lista = Find(Of System.Windows.Forms.CheckedListBox)(host.OpenForms.Last(Function(f) f.Controls.Find("lstColunas", True).Any()), "lstColunas")
+        For i = 0 To lista.Items.Count - 1
+            lista.SetItemChecked(i, False)
+        Next
+        Find(Of Button)(lista.FindForm(), "btnOK").PerformClick()
+        menu = Mostra(New MenuAnalisePropostas())
+        menu.Populate()
+        Assert.False(Find(Of DataGridView)(menu, "DG").Columns(AnalysisEstado).Visible)
     End Sub
 
     <Fact>
