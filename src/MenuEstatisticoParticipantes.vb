@@ -245,7 +245,7 @@ Public Class MenuEstatisticoParticipantes
 			If c.Visible AndAlso Not specialColumns.Contains(c.Index) Then nColumns += 1
 		Next
 
-		Dim width As Double = tamanhoContent / nColumns
+		Dim width As Double = If(nColumns = 0, 0, tamanhoContent / nColumns)
 		Dim widthFloor As Double = Math.Floor(width)
 		Dim extra As Integer = (width - widthFloor) * nColumns
 
