@@ -143,7 +143,7 @@ Public Class MenuEstatisticoVM
                     Dados.RemoveAll(Function(x) x.GetAnalysisData(True).Try(filter.Key, New List(Of PAAServices.Questionarios.PerguntaComRespostas.Resposta)).Select(Function(f) f.ValorText).Intersect(filter.Value).Count = 0)
                 ElseIf FilterType = FilterType.Text Then
                     'TextBox
-                    Dados.RemoveAll(Function(t) t.GetAnalysisData(True).Try(filter.Key, New List(Of PAAServices.Questionarios.PerguntaComRespostas.Resposta)).Select(Function(x) x.ValorText.ToLower.StripAccents).Where(Function(s) Not s.ContainsAny(filter.Value.Select(Function(x) x.ToLower.StripAccents).ToArray)).Any)
+                    Dados.RemoveAll(Function(t) Not t.GetAnalysisData(True).Try(filter.Key, New List(Of PAAServices.Questionarios.PerguntaComRespostas.Resposta)).Select(Function(x) x.ValorText.ToLower.StripAccents).Where(Function(s) s.ContainsAny(filter.Value.Select(Function(x) x.ToLower.StripAccents).ToArray)).Any)
                 End If
 
 
@@ -180,7 +180,7 @@ Public Class MenuEstatisticoVM
                         dias.Add(oData.Day)
                     End If
                 Next
-                s &= String.Join(",", dias)
+                s &= String.Join(",", dias) & " "
 
             Next
             strings.Add(s)
