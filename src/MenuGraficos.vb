@@ -17,8 +17,8 @@ Public Class MenuGraficos
     End Sub
 
     Private Sub DesenhaGraficos()
-        FlowGraficos.Controls.Clear()
         InovarMais.Core.Web.Extensions.UI.General.DisposeChildren(FlowGraficos)
+        FlowGraficos.Controls.Clear()
 
         For Each grafico As Grafico In lGraficos
 
