@@ -30,8 +30,8 @@ Public Class MenuGraficosPublicacoes
         DesenhaGraficos()
     End Sub
     Private Sub DesenhaGraficos()
-        FlowGraficos.Controls.Clear()
         DisposeChildren(FlowGraficos)
+        FlowGraficos.Controls.Clear()
         For Each g In lGraficos
             Dim c As New ctrlGraficoPublicacoes
             ' A Tamanho outside 0, 1 and 2 matches no branch, so that chart keeps the control's
