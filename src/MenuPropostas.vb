@@ -209,13 +209,17 @@ Public Class MenuPropostas
         tabelaDeCombos.Rows.Add(TipoOrdem.MaisRecenteParaMaisAntigo, TipoOrdem.MaisRecenteParaMaisAntigo.GetDescription)
         tabelaDeCombos.Rows.Add(TipoOrdem.MaisAntigoParaMaisRecente, TipoOrdem.MaisAntigoParaMaisRecente.GetDescription)
 
+        RemoveHandler cmbOrdem.SelectedValueChanged, AddressOf cmbFiltro_SelectedValueChanged
         cmbOrdem.DataSource = tabelaDeCombos
         cmbOrdem.DisplayMember = "Value"
         cmbOrdem.ValueMember = "Key"
         ' DataSource is bound before the handler is attached, so this binding does not trigger
-        ' FillGrid. Each call attaches one more handler, and Populate runs again after mass
-        ' actions and proponent changes.
-        AddHandler cmbOrdem.SelectedValueChanged, Sub() FillGrid()
+        ' FillGrid. The handler from an earlier call is removed first, since Populate runs again
+        ' after mass actions and proponent changes.
+        AddHandler cmbOrdem.SelectedValueChanged, AddressOf cmbFiltro_SelectedValueChanged
+    End Sub
+    Private Sub cmbFiltro_SelectedValueChanged(sender As Object, e As EventArgs)
+        FillGrid()
     End Sub
     Private Sub PreencheSituacao()
         Dim tabelaDeCombos As New DataTable
@@ -232,10 +236,11 @@ Public Class MenuPropostas
             tabelaDeCombos.Rows.Add(estado, estado)
         Next
 
+        RemoveHandler cmbEstado.SelectedValueChanged, AddressOf cmbFiltro_SelectedValueChanged
         cmbEstado.DataSource = tabelaDeCombos
         cmbEstado.DisplayMember = "Value"
         cmbEstado.ValueMember = "Key"
-        AddHandler cmbEstado.SelectedValueChanged, Sub() FillGrid()
+        AddHandler cmbEstado.SelectedValueChanged, AddressOf cmbFiltro_SelectedValueChanged
     End Sub
 
     ''' <summary>
@@ -531,30 +536,30 @@ Public Class MenuPropostas
     End Sub
 
     ''' <summary>
-    ''' After FillGrid the index selects whatever row now holds that position. It must still be
+    ''' After FillGrid the index selects whatever row now holds that position, if it is still
     ''' below the new row count.
     ''' </summary>
     Private Sub RefreshWithSelect(ByVal rIndex As Integer)
         FillGrid()
-        DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
     End Sub
 
 
     Private Sub ChangeToLockedState(rIndex As Integer)
         vm.LockAtividade(TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade))
         FillGrid()
-        DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
     End Sub
     Private Sub AlteraEstadoValidado(rIndex As Integer)
         vm.ValidaAtividade(TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade))
         FillGrid()
-        DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
     End Sub
     Private Sub AlteraEstadoAprovado(ByVal rIndex As Integer)
         Dim atividade As PAAServices.Atividades.Atividade = TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade)
         vm.AprovaAtividade(atividade, atividade.Plurianual)
         FillGrid()
-        DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
     End Sub
     ''' <summary>
     ''' Plurianual comes from the confirmation checkbox. The one-argument overload keeps the
@@ -564,13 +569,13 @@ Public Class MenuPropostas
         Dim atividade As PAAServices.Atividades.Atividade = TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade)
         vm.AprovaAtividade(atividade, ckOp)
         FillGrid()
-        DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
     End Sub
     Private Sub AlteraEstadoDeAvaliadoParaAprovado(ByVal rIndex As Integer)
         Dim atividade As PAAServices.Atividades.Atividade = TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade)
         vm.AprovaAtividade(atividade, atividade.Plurianual)
         FillGrid()
-        DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
     End Sub
     Private Sub AlteraEstadoDevolvido(ByVal rIndex As Integer)
         Dim atividade As PAAServices.Atividades.Atividade = TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade)
@@ -583,7 +588,7 @@ Public Class MenuPropostas
     Private Sub AlteraEstadoPublicado(ByVal rIndex As Integer)
         vm.PublicaAtividade(TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade))
         FillGrid()
-        DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
     End Sub
     Private Sub ApagaAtividade(ByVal rIndex As Integer)
         vm.RemoveAtividade(TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade))
@@ -963,7 +968,7 @@ Public Class MenuPropostas
     End Sub
 
     Private Sub DGDinamizador_SortCompare(sender As Object, e As DataGridViewSortCompareEventArgs) Handles DGDinamizador.SortCompare
-        If e.Column.Name = "65c2705a-f8b0-42f8-bb3f-4a93eef4c592" Then
+        If e.Column.Name = "65c2705a-f8b0-42f8-bb3f-4a93eef4c592" & "Dinamizador" Then
             UiExtensions.SortCompareInt(DGDinamizador, e)
 
         End If

@@ -306,6 +306,8 @@ Public Class PropostasTests
         Dim atv = NovaAtividade("Feira da ciência", EstadoAtivade.Validada)
         Dim host = Entra("aprovador", Perfil.Aprovador)
         Dim menu = AbreMenu(host)
+        ' Listed under its state, which it leaves once approved.
+        Find(Of G.ComboBox)(menu, "cmbEstado").SelectedValue = InovarMais.Core.Extensions.Enums.GetDescription(EstadoAtivade.Validada)
 
         ClicaAcao(menu, "funcAprovar", atv)
         Dim pergunta = Aberto(Of MyYesOrNoMessageBoxWithOp)(host)
@@ -317,6 +319,7 @@ Public Class PropostasTests
         Assert.Equal(EstadoAtivade.Aprovada, guardada.EstadoAtivade)
         Assert.True(guardada.Plurianual)
         Assert.Equal({"proponente@escola.pt"}, caixa.Destinatarios.ToArray())
+        Assert.Equal(0, Find(Of G.DataGridView)(menu, "DG").Rows.Count)
     End Sub
 
     <Fact>
