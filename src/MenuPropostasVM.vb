@@ -22,7 +22,7 @@ Public Class MenuPropostasVM
         ' Keeps activities whose Dinamizadores answers include the current user's ID, compared as
         ' a string.
         lAtividadesDinamizador = lAtividadesDinamizador.Where(Function(x) x.Questionario.Item(PAAServices.Questionarios.Proposta.Dinamizadores).Select(Function(f) f.ID).Distinct.Contains(CStr(UserSession.Get.IDUtilizador))).ToList()
-        lAtividadesDinamizador.RemoveAll(Function(x) x.Equals(x.IDUtilizador))
+        lAtividadesDinamizador.RemoveAll(Function(x) x.IDUtilizador = UserSession.Get.IDUtilizador)
 
         ' Only Proponente keeps activities in state Nova; every other profile loses them here.
         Select Case UserSession.Get.currentProfile.ID
