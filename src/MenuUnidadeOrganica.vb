@@ -82,7 +82,7 @@ Public Class MenuUnidadeOrganica
             Dim fName As String = IO.Path.GetFileName(CType(OpenFileDialog1.Files(f), Gizmox.WebGUI.Common.Resources.HttpPostedFileHandle).PostedFileName)
             ' A file that fails this check ends the handler before SaveLogo, so nothing is stored
             ' or shown, even if an earlier file in the loop was already read into logo.
-            If Not fName.Contains(".png") AndAlso Not fName.Contains(".jpg") AndAlso Not fName.Contains(".jpeg") Then
+            If Array.IndexOf(New String() {".png", ".jpg", ".jpeg"}, IO.Path.GetExtension(fName).ToLowerInvariant()) < 0 Then
                 MyMsg.W("Formato inválido, os formatos suportados são '.png', '.jpg' e '.jpeg'")
                 Exit Sub
             End If
@@ -121,7 +121,7 @@ Public Class MenuUnidadeOrganica
         'OBTEM O FICHEIRO A ENVIAR E LE BYTES
         For Each f In OpenFileDialog2.Files
             Dim fName As String = IO.Path.GetFileName(CType(OpenFileDialog2.Files(f), Gizmox.WebGUI.Common.Resources.HttpPostedFileHandle).PostedFileName)
-            If Not fName.Contains(".png") AndAlso Not fName.Contains(".jpg") AndAlso Not fName.Contains(".jpeg") Then
+            If Array.IndexOf(New String() {".png", ".jpg", ".jpeg"}, IO.Path.GetExtension(fName).ToLowerInvariant()) < 0 Then
                 MyMsg.W("Formato inválido, os formatos suportados são '.png', '.jpg' e '.jpeg'")
                 Exit Sub
             End If
