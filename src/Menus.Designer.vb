@@ -26,7 +26,7 @@ Partial Class Menus
         '
         'flowTop
         '
-        Me.flowTop.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
+        Me.flowTop.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
         Me.flowTop.Location = New System.Drawing.Point(0, 0)
         Me.flowTop.Name = "flowTop"
         Me.flowTop.Size = New System.Drawing.Size(1000, 22)
