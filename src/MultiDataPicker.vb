@@ -69,7 +69,7 @@ Public Class MultiDataPicker
 
         ' Duplicates are matched on the whole date-and-times text, so one day may appear with
         ' different hours.
-        If lDatas.Contains(mskData.Text & " das " & mskInicio.Text & " às " & mskTermo.Text) Then
+        If lDatas.Contains(CDate(mskData.Text).To_ddmmyyyy_ZeroPadded & " das " & mskInicio.Text.Replace(" ", "0") & " às " & mskTermo.Text.Replace(" ", "0")) Then
 
             MyMsg.W("Data já existente na listagem.")
 
