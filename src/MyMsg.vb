@@ -19,43 +19,16 @@ Public Class MyMsg
         oj.ShowDialog()
     End Sub
 
-    ''' <summary>
-    ''' These are shared across all calls. The parameterised Op overloads store the action and its
-    ''' argument here. The handlers read them only when an option is chosen, so they hold whatever
-    ''' the latest such call set.
-    ''' </summary>
-    Private Shared _opOne As Action(Of Object)
-    Private Shared _opTwo As Action(Of Object)
-    Private Shared _opOne_param As Object
-    Private Shared _opTwo_param As Object
-
     Friend Shared Sub Op(body As String, opOne As String, opTwo As String, one As Action(Of Object), one_param As Object, two As Action(Of Object), two_param As Object)
         Op(body, "AVISO", opOne, opTwo, one, one_param, two, two_param)
     End Sub
     Friend Shared Sub Op(body As String, subject As String, opOne As String, opTwo As String, one As Action(Of Object), one_param As Object, two As Action(Of Object), two_param As Object)
-        _opOne = one
-        _opTwo = two
-        _opOne_param = one_param
-        _opTwo_param = two_param
-
         Dim oj As New JEscolheUmaDeDuasOpcoes()
-        ' The handlers take no argument, so the stored parameter is supplied by InvokeOpOneMethod
-        ' or InvokeOpTwoMethod rather than bound here.
-        If one IsNot Nothing Then AddHandler oj.OpcaoUm, AddressOf InvokeOpOneMethod
-        If two IsNot Nothing Then AddHandler oj.OpcaoDois, AddressOf InvokeOpTwoMethod
+        ' The handlers take no argument, so each lambda binds this call's action and parameter.
+        If one IsNot Nothing Then AddHandler oj.OpcaoUm, Sub() one.Invoke(one_param)
+        If two IsNot Nothing Then AddHandler oj.OpcaoDois, Sub() two.Invoke(two_param)
         oj.PopulateForm(subject, body, opOne, opTwo)
         oj.ShowDialog()
-    End Sub
-
-    ''' <summary>
-    ''' This cannot meet a null _opOne from this class, because it is attached only when one is not
-    ''' Nothing.
-    ''' </summary>
-    Private Shared Sub InvokeOpOneMethod()
-        _opOne.Invoke(_opOne_param)
-    End Sub
-    Private Shared Sub InvokeOpTwoMethod()
-        _opTwo.Invoke(_opTwo_param)
     End Sub
 
 #End Region
@@ -169,15 +142,6 @@ Public Class MyMsg
         mymsg.ShowDialog()
     End Sub
 
-    ''' <summary>
-    ''' The same rule as the Op fields applies: these are read at click time, so they belong to the
-    ''' most recent parameterised YN call.
-    ''' </summary>
-    Private Shared _yes As Action(Of Object)
-    Private Shared _no As Action(Of Object)
-    Private Shared _yes_param As Object
-    Private Shared _no_param As Object
-
     Friend Shared Sub YN(body As String, showCloseButton As Boolean, yes As Action(Of Object), yes_param As Object, no As Action(Of Object), no_param As Object)
         YN(body, "AVISO", showCloseButton, yes, yes_param, no, no_param)
     End Sub
@@ -204,28 +168,13 @@ Public Class MyMsg
     End Sub
     Friend Shared Sub YN(body As String, subject As String, showCloseButton As Boolean, yes As Action(Of Object), yes_param As Object, no As Action(Of Object), no_param As Object)
 
-        _yes = yes
-        _no = no
-        _yes_param = yes_param
-        _no_param = no_param
-
         Dim mymsg As New MyYesOrNoMessageBox
 
         mymsg._ConteudoMensagem = body
         mymsg._TituloMensagem = subject
         mymsg._MostraBotaoFechar = showCloseButton
-        If yes IsNot Nothing Then AddHandler mymsg.BotaoSimClicked, AddressOf InvokeYesMethod
-        If no IsNot Nothing Then AddHandler mymsg.BotaoNaoClicked, AddressOf InvokeNoMethod
+        If yes IsNot Nothing Then AddHandler mymsg.BotaoSimClicked, Sub() yes.Invoke(yes_param)
+        If no IsNot Nothing Then AddHandler mymsg.BotaoNaoClicked, Sub() no.Invoke(no_param)
         mymsg.ShowDialog()
-    End Sub
-
-    ''' <summary>
-    ''' _yes is non-null here, because this handler is attached only when yes is not Nothing.
-    ''' </summary>
-    Private Shared Sub InvokeYesMethod()
-        _yes.Invoke(_yes_param)
-    End Sub
-    Private Shared Sub InvokeNoMethod()
-        _no.Invoke(_no_param)
     End Sub
 End Class

@@ -177,9 +177,11 @@ Public Class EstruturasQuestionariosTests
         Assert.Equal(carlos, lista(0).IDUtilizadorCoordenador)
         Assert.Equal(0, lista(1).IDUtilizador)
 
-        ' Deleted once confirmed.
+        ' Deleted once confirmed, also while the question of another row is still open.
         Celula(Of Button)(lv, 1, 1).PerformClick()
-        ResponderSim(host)
+        Celula(Of Button)(lv, 0, 1).PerformClick()
+        Find(Of Button)(host.OpenForms.OfType(Of MyYesOrNoMessageBox).First(), "BtSim").PerformClick()
+        Find(Of Button)(host.OpenForms.OfType(Of MyYesOrNoMessageBox).Last(), "BtNao").PerformClick()
         Espera(host)
         Assert.Equal({"Departamento de Línguas e Humanidades"}, EstruturaService.Get(Ano).Select(Function(x) x.Nome))
         Assert.Equal(1, lv.Items.Count)
