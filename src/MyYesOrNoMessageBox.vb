@@ -47,7 +47,7 @@ Public Class MyYesOrNoMessageBox
     Me.DisposeHandlers()
   End Sub
 
-  Private Sub btFechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub btFechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblFechar.Click
     Me.Close()
     Me.Dispose()
     Me.DisposeHandlers()
