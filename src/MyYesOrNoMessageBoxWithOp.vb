@@ -13,6 +13,7 @@ Public Class MyYesOrNoMessageBoxWithOp
         InitializeComponent()
         Me.txtMsg.Text = mensagem
         Me.lblFechar.Visible = mostraBtFechar
+        AddHandler Me.lblFechar.Click, AddressOf btFechar_Click
         Me.ckOp.Text = opText
 
         Me._parm = parm
