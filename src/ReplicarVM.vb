@@ -12,9 +12,9 @@ Public Class ReplicarVM
     Public Sub New(ano As Integer, id As String)
         questionId = id
         lAtiv = PAAServices.Atividades.AtividadeService.GetAllData(ano, False)
-        ' Only the first Estrutura answer is compared; First throws if an activity has no such
-        ' answer.
-        lAtiv.RemoveAll(Function(x) x.Questionario(PAAServices.Questionarios.Proposta.Estrutura).Select(Function(f) f.ID).First <> id)
+        ' Only the first Estrutura answer is compared; an activity with no such answer is
+        ' removed.
+        lAtiv.RemoveAll(Function(x) x.Questionario(PAAServices.Questionarios.Proposta.Estrutura).Select(Function(f) f.ID).FirstOrDefault <> id)
     End Sub
 
     Public Function [Get]() As List(Of PAAServices.Atividades.Atividade)

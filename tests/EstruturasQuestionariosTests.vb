@@ -204,6 +204,10 @@ Public Class EstruturasQuestionariosTests
         FreshProgramWithUser("gestora", Senha, Perfil.Gestor)
         Dim teatro = EstruturaService.Save(New Estrutura With {.AnoLetivo = Ano, .Nome = "Clube de Teatro", .Ordem = 1})
         Dim natal = NovaAtividade("Peça de Natal", teatro), festival = NovaAtividade("Festival de Primavera", teatro)
+        ' A proposal without a structure is left out of the rename.
+        Dim sarau As New Atividade With {.AnoLetivo = Ano}
+        sarau.Questionario(Designacao) = New List(Of Resposta) From {New Resposta With {.ID = "", .ValorText = "Sarau"}}
+        AtividadeService.Save(sarau)
         Dim host As DesktopHost = Nothing
         Dim menu = AbreMenu(Of MenuEstruturas)(host)
         Dim lv = Find(Of ListView)(menu, "LV")
