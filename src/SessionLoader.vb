@@ -41,7 +41,7 @@ Public Class SessionLoader
 
             Dim coordenarEstrutura = lstEstruturas.FirstOrDefault(Function(x) x.IDUtilizadorCoordenador = id)
 
-            sessao.IDUtilizador = utilizador.ID
+            sessao.IDUtilizador = id
 
             ' para os utilizadores tem de ler os perfis da base de dados
             Dim perfisDicButilizadores = PerfisUtilizadores.Get().
@@ -49,7 +49,7 @@ Public Class SessionLoader
 
             ' Profiles are looked up by the user ID as a string, and a user with no entry falls
             ' back to an empty list, so only structure roles can apply.
-            Dim perfisdoUtilizador = perfisDicButilizadores.Try(CStr(utilizador.ID), New List(Of Perfil))
+            Dim perfisdoUtilizador = perfisDicButilizadores.Try(CStr(id), New List(Of Perfil))
 
             ' Duplicates added below are harmless because the filter only checks Contains.
             Dim listaPerfisInteiros = perfisdoUtilizador.Select(Function(x) x.ID).Distinct.ToList
@@ -75,7 +75,7 @@ Public Class SessionLoader
 
 
 
-            sessao.Nome = utilizador.Nome
+            sessao.Nome = If(utilizador IsNot Nothing, utilizador.Nome, login)
 
             ' A missing or non-boolean setting throws inside CBool and is ignored, keeping the
             ' current value.
