@@ -42,9 +42,14 @@ Public Class Taskinator
 
     Private Sub RunLongTask(ByVal args As Args)
 
-        result = args.LongRunnigTask.Invoke(args.Params)
-        ' Set after result, so a tick that sees True also finds the result.
-        taskFinished = True
+        Try
+            result = args.LongRunnigTask.Invoke(args.Params)
+        Catch ex As Exception
+            result = Nothing
+        Finally
+            ' Set after result, so a tick that sees True also finds the result.
+            taskFinished = True
+        End Try
 
     End Sub
 
@@ -66,8 +71,13 @@ Public Class Taskinator
 
     Private Sub RunLongTaskWithouParams(ByVal task As FunctNoParams)
 
-        result = task.Invoke
-        taskFinished = True
+        Try
+            result = task.Invoke
+        Catch ex As Exception
+            result = Nothing
+        Finally
+            taskFinished = True
+        End Try
 
     End Sub
 
