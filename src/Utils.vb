@@ -325,10 +325,12 @@ Public Class Utils
 
         If HttpContext.Current Is Nothing Then
             DailyLogTaskPAAService.Log("HttpContext.Current null :: Utils.URL")
+            Return ""
         End If
 
         If HttpContext.Current.Request Is Nothing Then
             DailyLogTaskPAAService.Log("HttpContext.Current.Request null :: Utils.URL")
+            Return ""
         End If
 
         Dim req = HttpContext.Current.Request
@@ -356,6 +358,7 @@ Public Class Utils
 
         Using outputPdfDoc As New PdfDocument()
 
+            Try
             For Each e As Stream In ListaPDFs
 
                 ' Import mode is what allows these pages to be copied into another document. Pages
@@ -369,6 +372,11 @@ Public Class Utils
                 End Using
                 e.Dispose()
             Next
+            Finally
+                For Each s As Stream In ListaPDFs
+                    If s IsNot Nothing Then s.Dispose()
+                Next
+            End Try
 
             Using memoryStream As New MemoryStream()
 
