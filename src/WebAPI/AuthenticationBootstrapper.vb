@@ -51,8 +51,11 @@ Namespace WebAPI
                  End Function)
 
             ' Inserindo um pipeline de validação de Forbidden
-            pipelines.OnError += Function()
-                                     Return HttpStatusCode.Forbidden
+            pipelines.OnError += Function(ctx As NancyContext, ex As Exception) As Object
+                                     If TypeOf ex Is UnauthorizedAccessException Then
+                                         Return HttpStatusCode.Forbidden
+                                     End If
+                                     Return Nothing
                                  End Function
 
             StatelessAuthentication.Enable(pipelines, config)
