@@ -1,5 +1,6 @@
 #If ExcludeIt <> "1" Then
 Imports Nancy
+Imports System.Web
 Imports InovarMais.Core.Extensions.Collections
 
 Namespace WebAPI
@@ -117,7 +118,7 @@ Namespace WebAPI
       For Each ob In dataSource
         ' Only the first DicValues entry is used. An empty dictionary makes First throw.
         ' AwayFromZero turns 0.125 into 0.13.
-        list.Add("['" & ob.SerieName & "'," & Math.Round(ob.DicValues.First.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", ".") & "]")
+        list.Add("['" & HttpUtility.JavaScriptStringEncode(ob.SerieName) & "'," & Math.Round(ob.DicValues.First.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", ".") & "]")
       Next
       Return "[" & String.Join(",", list) & "]"
     End Function
@@ -128,8 +129,8 @@ Namespace WebAPI
       For Each ob In dataSource
         ' This is overwritten on each pass, so it keeps the last series' key. With no series it
         ' stays "".
-        columnName = "'string', '" & ob.DicValues.First.Key & "'"
-        list.Add("['" & ob.SerieName & "'," & Math.Round(ob.DicValues.First.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", ".") & "]")
+        columnName = "'string', '" & HttpUtility.JavaScriptStringEncode(ob.DicValues.First.Key) & "'"
+        list.Add("['" & HttpUtility.JavaScriptStringEncode(ob.SerieName) & "'," & Math.Round(ob.DicValues.First.Value, 2, MidpointRounding.AwayFromZero).ToString.Replace(",", ".") & "]")
       Next
       Return New Tuple(Of String, String)("[" & String.Join(",", list) & "]", columnName)
     End Function
