@@ -343,6 +343,12 @@ Public Class WebApiTests
         Assert.Contains("<h3>Público-alvo</h3>", WebUtility.HtmlDecode(r.Texto))
         Assert.Contains("['Alunos',", r.Texto)
         Assert.Equal(404, Pedido("GET", "api/Graphs/" & (f.IdGrafico + 100) & "/" & f.Ano).Estado)
+
+        ' Split by a question that no activity answered, the chart has no values to show.
+        Dim porCategoria = PAAServices.GraficosPublicacoes.GraficosPublicacoesService.Save(New PAAServices.GraficosPublicacoes.GraficoPublicacoes With {
+            .Titulo = "Por categoria", .QuestionarioId = Proposta.ID, .Opcao1 = Proposta.PublicoAlvo, .Opcao2 = Proposta.CategoriaModalidade,
+            .Tipologia = PAAServices.GraficosPublicacoes.GraficosPublicacoesEnums.TipoGrafico.Circular}).Id
+        Assert.Equal(200, Pedido("GET", "api/Graphs/" & porCategoria & "/" & f.Ano).Estado)
     End Sub
 
     <Fact>

@@ -72,7 +72,10 @@ Namespace WebAPI
         Private Function OneSerie(g As GraphToHtml) As String
             Dim points As New List(Of String)()
             For Each info In g.DataSource
-                points.Add("['" + info.SerieName + "'," + Math.Round(info.DicValues.First().Value, 2, MidpointRounding.AwayFromZero).ToString().Replace(",", ".") + "]")
+                If (info.DicValues.Count = 0) Then
+                    Continue For
+                End If
+                points.Add("['" + HttpUtility.JavaScriptStringEncode(info.SerieName) + "'," + Math.Round(info.DicValues.First().Value, 2, MidpointRounding.AwayFromZero).ToString().Replace(",", ".") + "]")
             Next
             Return "[" + String.Join(",", points) + "]"
         End Function
@@ -87,8 +90,11 @@ Namespace WebAPI
             Dim points As New List(Of String)()
             Dim nomeBarra As String = ""
             For Each info In g.DataSource
-                nomeBarra = "'string', '" + info.DicValues.First().Key + "'"
-                points.Add("['" + info.SerieName + "'," + Math.Round(info.DicValues.First().Value, 2, MidpointRounding.AwayFromZero).ToString().Replace(",", ".") + "]")
+                If (info.DicValues.Count = 0) Then
+                    Continue For
+                End If
+                nomeBarra = "'string', '" + HttpUtility.JavaScriptStringEncode(info.DicValues.First().Key) + "'"
+                points.Add("['" + HttpUtility.JavaScriptStringEncode(info.SerieName) + "'," + Math.Round(info.DicValues.First().Value, 2, MidpointRounding.AwayFromZero).ToString().Replace(",", ".") + "]")
             Next
             Return New Tuple(Of String, String)("[" + String.Join(",", points) + "]", nomeBarra)
         End Function
@@ -110,14 +116,14 @@ Namespace WebAPI
                 Return "[]"
             End If
 
-            points.Add("['" + g.CurrentChartTitle + "'," + String.Join(",", g.DataSource.First().DicValues.Keys.Select(Function(x) "'" + x + "'")) + "]")
+            points.Add("['" + HttpUtility.JavaScriptStringEncode(g.CurrentChartTitle) + "'," + String.Join(",", g.DataSource.First().DicValues.Keys.Select(Function(x) "'" + HttpUtility.JavaScriptStringEncode(x) + "'")) + "]")
 
             For Each info In g.DataSource
                 Dim values As New List(Of String)()
                 For Each kv As KeyValuePair(Of String, Double) In info.DicValues
                     values.Add(Math.Round(kv.Value, 2, MidpointRounding.AwayFromZero).ToString().Replace(",", "."))
                 Next
-                points.Add("['" + info.SerieName + "'," + String.Join(",", values) + "]")
+                points.Add("['" + HttpUtility.JavaScriptStringEncode(info.SerieName) + "'," + String.Join(",", values) + "]")
             Next
 
             Return "[" + String.Join(",", points) + "]"
