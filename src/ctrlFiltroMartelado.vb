@@ -11,6 +11,7 @@ Public Class ctrlFiltroMartelado
         ' Empty strings keep the school-year defaults set by ClearSelection.
         If inicio <> "" Then dtpInicio.Value = CDate(inicio)
         If fim <> "" Then dtpFim.Value = CDate(fim)
+        If inicio <> "" OrElse fim <> "" Then ckbDatas.Checked = True
     End Sub
 
     Public Function GetCtrlAnswers() As Dictionary(Of String, List(Of String))
