@@ -113,7 +113,7 @@ Public Class ctrlGrafico
             AspPageBox1.Update()
 
         Catch ex As Exception
-
+            MyMsg.W("Ocorreu um erro ao apresentar o gráfico." & vbNewLine & ex.Message)
         End Try
 
     End Sub
