@@ -67,7 +67,8 @@ Public Class ctrlRecuperacaoAtividade
         result.ForEach(Sub(x) Me.atv.Questionario.Remove(x))
 
         'assegurar as estruturas
-        Dim est = PAAServices.Estruturas.EstruturaService.Get(Me.anoLetivo).Find(Function(x) x.Nome = Me.atv.Questionario.Try(PAAServices.Questionarios.Proposta.Estrutura, New List(Of PAAServices.Questionarios.PerguntaComRespostas.Resposta)).First().ValorText)
+        Dim respEst = Me.atv.Questionario.Try(PAAServices.Questionarios.Proposta.Estrutura, New List(Of PAAServices.Questionarios.PerguntaComRespostas.Resposta)).FirstOrDefault()
+        Dim est = If(respEst Is Nothing, Nothing, PAAServices.Estruturas.EstruturaService.Get(Me.anoLetivo).Find(Function(x) x.Nome = respEst.ValorText))
         If est IsNot Nothing Then
             Me.atv.Questionario(PAAServices.Questionarios.Proposta.Estrutura) = {New PAAServices.Questionarios.PerguntaComRespostas.Resposta With {.ID = CStr(est.Id), .ValorText = est.Nome}}.ToList()
         End If

@@ -594,6 +594,19 @@ Public Class PlanosTests
         Assert.Equal(EstadoAtivade.Ativada, copia.EstadoAtivade)
         Assert.Equal({"10-03-2025 das 09:00 às 12:00", "10-11-2024 das 00:00 às 23:59"}, copia.Questionario(Proposta.Datas).Select(Function(r) r.ValorText))
         Assert.Single(PlanoAnualService.GetAtividadesRecuperadas(Ano))
+
+        ' One without a structure is recovered too, while the new year has structures.
+        PAAServices.Estruturas.EstruturaService.Save(New PAAServices.Estruturas.Estrutura With {.AnoLetivo = Ano, .Nome = "Desporto escolar", .Ordem = 1})
+        NovaAtividade(anterior, "Horta escolar", Nothing, EstadoAtivade.Realizada, plurianual:=True)
+        QuandoAberto(Of JRecuperaPlurianuais)(
+            Sub(f)
+                Dim ctrl = DirectCast(DirectCast(Find(Of G.ListView)(f, "LV").Items(0), G.ListViewPanelItem).Panel, ctrlRecuperacaoAtividade)
+                Find(Of G.ComboBox)(ctrl, "cmbProponentes").SelectedValue = vera
+                Clica(ctrl, "btnGuardar")
+                f.Close()
+            End Sub)
+        Clica(menu, "btPlurianuais")
+        Assert.Contains(AtividadeService.GetAllData(Ano, False), Function(x) x.Nome() = "Horta escolar")
     End Sub
 
     <Fact>
