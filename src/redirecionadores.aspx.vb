@@ -63,6 +63,8 @@ Public Class Zip
         'Create a ZipFile object that points to the input file.
 
         Dim zf As ICSharpCode.SharpZipLib.Zip.ZipFile = New ICSharpCode.SharpZipLib.Zip.ZipFile(zipFilePath)
+        Dim InputStream As IO.Stream = Nothing
+        Try
 
         'Set an optional password to be used for unzipping files.
         If Not String.IsNullOrEmpty(password) Then
@@ -72,7 +74,6 @@ Public Class Zip
 
         'Declare an InputStream instance and reuse it for every entry we extact. An InputStream
         'is responsible for extracting a given entry from the Archive file.
-        Dim InputStream As IO.Stream = Nothing
 
         'Now process each entry of the Archive file
         For Each theEntry As ICSharpCode.SharpZipLib.Zip.ZipEntry In zf
@@ -81,14 +82,18 @@ Public Class Zip
 
             'Call the ExtractFile method which is responsible for extracting the given file (or Directory) in the entry.
             ExtractFile(InputStream, theEntry, targetPath)
+            InputStream.Dispose()
+            InputStream = Nothing
         Next
 
+        Finally
         'Finally close the stream
         If (Not (InputStream) Is Nothing) Then
             InputStream.Dispose()
         End If
 
         zf.Close()
+        End Try
     End Sub
 
     ''' <summary>
