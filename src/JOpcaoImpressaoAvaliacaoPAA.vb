@@ -14,11 +14,12 @@ Public Class JOpcaoImpressaoAvaliacaoPAA
         If Me.rbt2P.Checked Then per = Periodo.Periodo2
         If Me.rbt3P.Checked Then per = Periodo.Periodo3
         If Me.rbtGlobal.Checked Then per = Periodo.Todos
+        Dim comTabelas As Boolean = ckbTabelas.Checked
 
         Me.Close()
         Me.Dispose()
 
-        RaiseEvent Imprime(ImpressoesHelper.TipoDoc.PDF, per, Me.ckbTabelas.Checked)
+        RaiseEvent Imprime(ImpressoesHelper.TipoDoc.PDF, per, comTabelas)
 
     End Sub
 
@@ -31,11 +32,12 @@ Public Class JOpcaoImpressaoAvaliacaoPAA
         If Me.rbt2P.Checked Then per = Periodo.Periodo2
         If Me.rbt3P.Checked Then per = Periodo.Periodo3
         If Me.rbtGlobal.Checked Then per = Periodo.Todos
+        Dim comTabelas As Boolean = ckbTabelas.Checked
 
         Me.Close()
         Me.Dispose()
 
-        RaiseEvent Imprime(ImpressoesHelper.TipoDoc.Word, per, Me.ckbTabelas.Checked)
+        RaiseEvent Imprime(ImpressoesHelper.TipoDoc.Word, per, comTabelas)
 
     End Sub
 

@@ -27,19 +27,21 @@ Public Class JOpcaoImpressaoAvaliacaoPAA2019
     Private Sub btPdf_Click(sender As Object, e As EventArgs) Handles btPdf.Click
         ' The selection is read before the form is closed and disposed below.
         Dim p As Integer = CInt(cmbIntervalo.SelectedValue)
+        Dim comTabelas As Boolean = ckbTabelas.Checked
 
         Me.Close()
         Me.Dispose()
 
-        RaiseEvent Imprime(ImpressoesHelper.TipoDoc.PDF, CType(p, Periodo), ckbTabelas.Checked)
+        RaiseEvent Imprime(ImpressoesHelper.TipoDoc.PDF, CType(p, Periodo), comTabelas)
     End Sub
 
     Private Sub btDoc_Click(sender As Object, e As EventArgs) Handles btDoc.Click
         Dim p As Integer = CInt(cmbIntervalo.SelectedValue)
+        Dim comTabelas As Boolean = ckbTabelas.Checked
 
         Me.Close()
         Me.Dispose()
 
-        RaiseEvent Imprime(ImpressoesHelper.TipoDoc.Word, CType(p, Periodo), ckbTabelas.Checked)
+        RaiseEvent Imprime(ImpressoesHelper.TipoDoc.Word, CType(p, Periodo), comTabelas)
     End Sub
 End Class

@@ -21,12 +21,13 @@ Public Class JOpcaoImpressaoRelatorioPAA
     If rbt2P.Checked Then per = Periodo.Periodo2
     If rbt3P.Checked Then per = Periodo.Periodo3
     If rbtGlobal.Checked Then per = Periodo.Todos
+    Dim comTextos As Boolean = ckbTextos.Checked
 
     ' The window is closed and disposed before the event is raised, so handlers run with this form
     ' already gone.
     Me.Close()
     Me.Dispose()
-    RaiseEvent Imprime(op, ImpressoesHelper.TipoDoc.PDF, ckbTextos.Checked, organizacao, per)
+    RaiseEvent Imprime(op, ImpressoesHelper.TipoDoc.PDF, comTextos, organizacao, per)
 
   End Sub
 
@@ -49,10 +50,11 @@ Public Class JOpcaoImpressaoRelatorioPAA
     If rbt2P.Checked Then per = Periodo.Periodo2
     If rbt3P.Checked Then per = Periodo.Periodo3
     If rbtGlobal.Checked Then per = Periodo.Todos
+    Dim comTextos As Boolean = ckbTextos.Checked
 
     Me.Close()
     Me.Dispose()
-    RaiseEvent Imprime(op, ImpressoesHelper.TipoDoc.Word, ckbTextos.Checked, organizacao, per)
+    RaiseEvent Imprime(op, ImpressoesHelper.TipoDoc.Word, comTextos, organizacao, per)
   End Sub
 
   ''' <summary>
