@@ -101,9 +101,9 @@ Public Class ExpExcel
                         allRespostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(x) x.Alunos).Select(Function(x) x.Respostas.Try(pergunta.ID, New List(Of PerguntaComRespostas.Resposta)).FirstOrDefault).Where(Function(x) x IsNot Nothing).ToList())
                         allRespostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(x) x.NaoAlunos).SelectMany(Function(x) x.Respostas.Try(pergunta.ID, New List(Of PerguntaComRespostas.Resposta))).ToList())
 
-                        ' There is one row per distinct ID and text pair, but the count matches on
+                        ' There is one row per distinct text, matching the count, which matches on
                         ' text alone.
-                        Dim respostasUniques = allRespostas.Select(Function(x) New With {Key x.ID, Key x.ValorText}).Distinct
+                        Dim respostasUniques = allRespostas.Select(Function(x) New With {Key x.ValorText}).Distinct
 
                         Dim totalAlunos As Integer = 0
                         Dim valueTotal As Integer = 0
@@ -134,10 +134,10 @@ Public Class ExpExcel
 
                         Dim allRespostas As New List(Of PerguntaComRespostas.Resposta)
 
-                        ' Each participant gives at most its first answer. Participants without an
-                        ' answer give Nothing, which is removed below.
-                        allRespostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(x) x.Alunos).Select(Function(x) x.Respostas.Try(pergunta.ID, New List(Of PerguntaComRespostas.Resposta)).FirstOrDefault).ToList())
-                        allRespostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(x) x.NaoAlunos).Select(Function(x) x.Respostas.Try(pergunta.ID, New List(Of PerguntaComRespostas.Resposta)).FirstOrDefault).ToList())
+                        ' Each participant gives every answer it chose. Nothing entries, if any, are
+                        ' removed below.
+                        allRespostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(x) x.Alunos).SelectMany(Function(x) x.Respostas.Try(pergunta.ID, New List(Of PerguntaComRespostas.Resposta))).ToList())
+                        allRespostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(x) x.NaoAlunos).SelectMany(Function(x) x.Respostas.Try(pergunta.ID, New List(Of PerguntaComRespostas.Resposta))).ToList())
                         allRespostas.RemoveAll(Function(x) x Is Nothing)
                         ' Options with no answers still get a row with 0. Answers that match no
                         ' defined option are neither listed nor included in the Total.

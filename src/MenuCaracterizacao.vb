@@ -205,9 +205,9 @@ Public Class MenuCaracterizacao
 
     Private Sub TrataRespostasOpcoes(ByVal q As Pergunta, ByVal flow As FlowLayoutPanel)
         Dim respostas = New List(Of PerguntaComRespostas.Resposta)
-        ' Both groups add only their first answer to this question.
-        respostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(y) y.Alunos).Select(Function(t) t.Respostas.Try(q.ID, New List(Of PerguntaComRespostas.Resposta)).FirstOrDefault()).ToList())
-        respostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(y) y.NaoAlunos).Select(Function(t) t.Respostas.Try(q.ID, New List(Of PerguntaComRespostas.Resposta)).FirstOrDefault()).ToList())
+        ' Both groups add every answer they gave to this question.
+        respostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(y) y.Alunos).SelectMany(Function(t) t.Respostas.Try(q.ID, New List(Of PerguntaComRespostas.Resposta))).ToList())
+        respostas.AddRange(UserSession.Get.listaAtividadesParticipantesParaGraficos.Select(Function(x) x.Value).SelectMany(Function(y) y.NaoAlunos).SelectMany(Function(t) t.Respostas.Try(q.ID, New List(Of PerguntaComRespostas.Resposta))).ToList())
         respostas.RemoveAll(Function(x) x Is Nothing)
 
 
