@@ -33,17 +33,17 @@ Public Class JRedacaoAvaliacaoPAA
     Private _plano As PlanoAnual
     Private _textObject As TextoPlano
     Private Sub cmbSeccao_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim pendentes As Boolean = changesToSave
         ' Edits made to the previous section are copied into its text object before switching,
         ' since the boxes are reused for every section.
         If _textObject IsNot Nothing Then
             _textObject.TituloText = txtNomeArea.Text
             _textObject.TextoText = txtTexto.Text
-            changesToSave = True
         End If
 
         If cmbSeccao.SelectedValue < 1 Then
-            ' Assigning Text here and below can raise TextChanged, which sets changesToSave even
-            ' without user edits.
+            ' Assigning Text here and below can raise TextChanged, which sets changesToSave, so the
+            ' flag is put back after the End If.
             txtNomeArea.Text = ""
             txtTexto.Text = ""
             txtNomeArea.Enabled = False
@@ -63,6 +63,7 @@ Public Class JRedacaoAvaliacaoPAA
             txtNomeArea.Enabled = True
             txtTexto.Enabled = True
         End If
+        changesToSave = pendentes
     End Sub
 
     Private Sub btGuardar_Click(sender As Object, e As EventArgs) Handles btGuardar.Click

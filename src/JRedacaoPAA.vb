@@ -38,12 +38,12 @@ Public Class JRedacaoPAA
     End Sub
 
     Private Sub cmbSeccao_SelectedValueChanged(sender As Object, e As EventArgs)
+        Dim pendentes As Boolean = changesToSave
         ' The two boxes are shared by all sections, so the outgoing section's text is copied into
         ' its object before another one is loaded.
         If _textObject IsNot Nothing Then
             _textObject.TituloText = txtNomeArea.Text
             _textObject.TextoText = txtTexto.Text
-            changesToSave = True
         End If
         If cmbSeccao.SelectedValue < 1 Then
             txtNomeArea.Text = ""
@@ -51,6 +51,7 @@ Public Class JRedacaoPAA
             txtNomeArea.Enabled = False
             txtTexto.Enabled = False
             _textObject = Nothing
+            changesToSave = pendentes
             Return
         End If
         _textObject = _plano.TextosPAA.Find(Function(x) x.IdTipoTexto = cmbSeccao.SelectedValue)
@@ -61,10 +62,11 @@ Public Class JRedacaoPAA
             _textObject.IdTipoTexto = cmbSeccao.SelectedValue
             _plano.TextosPAA.Add(_textObject)
         End If
-        ' Assigning Text raises the TextChanged handlers, which set changesToSave even when
-        ' nothing was typed.
+        ' Assigning Text raises the TextChanged handlers, which set changesToSave, so the flag is
+        ' put back to what it was before the switch.
         txtNomeArea.Text = _textObject.TituloText
         txtTexto.Text = _textObject.TextoText
+        changesToSave = pendentes
         txtNomeArea.Enabled = True
         txtTexto.Enabled = True
     End Sub
