@@ -109,10 +109,9 @@ Public Class MenuEstatisticoProponenteVM
                             D.RemoveAll(Function(t)
                                             Dim dados = t.GetAnalysisData(True).Try(kvF.Key, New List(Of Questionarios.PerguntaComRespostas.Resposta))
                                             Dim valores = dados.Select(Function(x) x.ValorText.ToLower.StripAccents)
-                                            ' An activity is removed if any of its answers
-                                            ' contains none of the terms, so every answer must
-                                            ' match at least one term.
-                                            Return valores.Where(Function(f) Not f.ContainsAny(kvF.Value.Select(Function(x) x.ToLower.StripAccents).ToArray)).Any()
+                                            ' An activity is removed if none of its answers
+                                            ' contains any of the terms.
+                                            Return Not valores.Where(Function(f) f.ContainsAny(kvF.Value.Select(Function(x) x.ToLower.StripAccents).ToArray)).Any()
 
                                         End Function)
                     End Select
@@ -159,7 +158,7 @@ Public Class MenuEstatisticoProponenteVM
                         dias_mes.Add(_Data.Day)
                     End If
                 Next
-                datas_a += String.Join(",", dias_mes)
+                datas_a += String.Join(",", dias_mes) & " "
 
             Next
 

@@ -289,11 +289,15 @@ Public Class MenuEstruturas
     Private Sub ApagaLinha(dto As PAAServices.Estruturas.Estrutura)
         Dim key As String = LogHelper.BuildKey(LogId.MenuEstruturasLog, LogId.RemovacaoEstruturas)
         EstruturaService.Delete(dto, UserSession.Get.Nome)
+        lEstruturas.Clear()
+        For Each it As ListViewItem In LV.Items
+            lEstruturas.Add(CType(it.Tag, PAAServices.Estruturas.Estrutura))
+        Next
         lEstruturas.Remove(dto)
         'log
         PAAServices.Log.LogService.Save(New PAAServices.Log.Log(key, Now, UserSession.Get.Nome, "Estrutura '" + dto.Nome + "' removida a " + Now.Date.To_ddmmyyyy_ZeroPadded + " por " + UserSession.Get.Nome))
-        ' The grid is rebuilt in lEstruturas order. Unsaved drag reordering is lost, but unsaved
-        ' field edits remain because the controls edit the same objects.
+        ' The grid is rebuilt in lEstruturas order, taken from the rows, so unsaved drag reordering
+        ' and unsaved field edits remain, because the controls edit the same objects.
         FillGrid()
     End Sub
 
