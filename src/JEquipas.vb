@@ -7,6 +7,7 @@ Public Class JEquipas
 	Private eqAtual As Equipas.Equipa
 
 	Private Sub DG_CellClick(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DG.CellClick
+		If e.RowIndex < 0 Then Exit Sub
 		Dim eq As Equipas.Equipa = DG.CurrentRow.Tag
 		' The user grid is rebuilt from the team's stored list when another team is selected, so
 		' ticks not yet saved for the previous team are lost.
