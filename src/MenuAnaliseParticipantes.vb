@@ -229,8 +229,8 @@ Partial Public Class MenuAnaliseParticipantes
 
     Sub Populate() Implements ImMenu.Populate
 
-        Me.Flow.Controls.Clear()
         Me.Flow.DisposeChildren()
+        Me.Flow.Controls.Clear()
 
         ' This returns before the view model is built, because its constructor loads data for the
         ' selected year.

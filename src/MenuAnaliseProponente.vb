@@ -7,8 +7,8 @@ Public Class MenuAnaliseProponente
 
 
     Public Sub Populate() Implements ImMenu.Populate
-        Me.Flow.Controls.Clear()
         UI.DisposeChildren(Me.Flow)
+        Me.Flow.Controls.Clear()
 
         ' With no school year (0) the screen stays empty and disabled until it is populated again.
         If UserSession.Get.AnoLetivo = 0 Then

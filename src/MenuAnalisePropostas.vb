@@ -6,9 +6,9 @@ Public Class MenuAnalisePropostas
     Implements ImMenu
 
     Public Sub Populate() Implements ImMenu.Populate
-        Flow.Controls.Clear()
         ' Children are disposed as well as removed, since each populate builds new ones.
         InovarMais.Core.Web.Extensions.UI.General.DisposeChildren(Flow)
+        Flow.Controls.Clear()
         ' Zero means no school year is selected, so the screen is disabled.
         If UserSession.Get().AnoLetivo = 0 Then
             MyMsg.W("Não tem um ano letivo selecionado.")
