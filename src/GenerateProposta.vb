@@ -184,7 +184,7 @@ Public Class GenerateProposta
 
         ' PDFs are merged into a single file. A lone PDF is returned as is, without going through
         ' the merge.
-        If extensao = ".pdf" Then
+        If tipo = ImpressoesHelper.TipoDoc.PDF Then
             Dim lStream As New List(Of IO.Stream)
             If lBytes.Count = 1 Then
                 Return lBytes.First
