@@ -117,7 +117,7 @@ Public Class DataListToRecover
             Exit Sub
         End If
         ' The same date with different times counts as a new entry.
-        If exist.Contains(mskData.Text & " das " & mskInicio.Text & " às " & mskTermo.Text) Then
+        If exist.Contains(CDate(mskData.Text).To_ddmmyyyy_ZeroPadded & " das " & mskInicio.Text.Replace(" ", "0") & " às " & mskTermo.Text.Replace(" ", "0")) Then
             MyMsg.W("Data já existente na listagem.")
             Exit Sub
         End If
@@ -137,7 +137,7 @@ Public Class DataListToRecover
 
     Private Sub AddSingleDate()
         Dim ctrl As New DataCtrl With {.Margin = New Gizmox.WebGUI.Forms.Padding(5, 0, 0, 0)}
-        ctrl.Populate(mskData.Text & " das " & mskInicio.Text & " às " & mskTermo.Text)
+        ctrl.Populate(CDate(mskData.Text).To_ddmmyyyy_ZeroPadded & " das " & mskInicio.Text.Replace(" ", "0") & " às " & mskTermo.Text.Replace(" ", "0"))
         AddHandler ctrl.RemoveData, AddressOf RemoveControl
         flowDatas.Controls.Add(ctrl)
         RaiseEvent EscolheuOpcao((From x In Reposta().Respostas Select x.ValorText.Substring(0, 10)).ToList())
