@@ -53,14 +53,14 @@ Public Class JImpressoesPicker
 
     Private Sub btDocProposta_Click(sender As Object, e As EventArgs) Handles btDocProposta.Click
         docType = ImpressoesHelper.TipoDoc.Word
-        contentType = DownloadContentType.Docx
+        contentType = DownloadContentType.Zip
         ext = ".zip"
         GetSelectedToPrint()
     End Sub
 
     Private Sub btExProposta_Click(sender As Object, e As EventArgs) Handles btExProposta.Click
         docType = ImpressoesHelper.TipoDoc.Excel
-        contentType = DownloadContentType.Xlsx
+        contentType = DownloadContentType.Zip
         ext = ".zip"
         GetSelectedToPrint()
     End Sub
