@@ -36,6 +36,7 @@ Public Class MenuQuestionarios
         For Each q In lquestionarios.OrderBy(Function(x) x.Ordem)
             Questionarios.Rows.Add(q.ID, q.Nome)
         Next
+        RemoveHandler cbxQuestionario.SelectedValueChanged, AddressOf cbxQuestionario_SelectedValueChanged
         cbxQuestionario.SetDataSource(Questionarios, "Key", "Value")
         ' Attached after SetDataSource, so filling the list does not itself redraw the editor.
         AddHandler cbxQuestionario.SelectedValueChanged, AddressOf cbxQuestionario_SelectedValueChanged
