@@ -62,7 +62,7 @@ Namespace WebAPI
             End If
             Dim ms As New System.IO.MemoryStream(bytesImage.Image)
             Dim contentType = "image/jpeg"
-            If bytesImage.Name.Contains(".png") Then
+            If System.IO.Path.GetExtension(bytesImage.Name).ToLowerInvariant() = ".png" Then
                 contentType = "image/png"
             End If
             Dim img As Response = Me.Response.FromStream(ms, contentType)
