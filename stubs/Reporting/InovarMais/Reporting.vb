@@ -65,18 +65,24 @@ Namespace InovarMais.Reporting
 
         ''' <summary>
         ''' Joins PDF files into one, their pages in list order. Each stream is disposed once its pages
-        ''' are copied.
+        ''' are copied, and all of them if one fails to open.
         ''' </summary>
         Public Shared Function JuntarVariosPDFsNumSo(ListaPDFs As List(Of Stream)) As Byte()
             Using resultado As New PdfSharp.Pdf.PdfDocument()
-                For Each s In ListaPDFs
-                    Using origem = PdfSharp.Pdf.IO.PdfReader.Open(s, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
-                        For Each pagina In origem.Pages
-                            resultado.AddPage(pagina)
-                        Next
-                    End Using
-                    s.Dispose()
-                Next
+                Try
+                    For Each s In ListaPDFs
+                        Using origem = PdfSharp.Pdf.IO.PdfReader.Open(s, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                            For Each pagina In origem.Pages
+                                resultado.AddPage(pagina)
+                            Next
+                        End Using
+                        s.Dispose()
+                    Next
+                Finally
+                    For Each s In ListaPDFs
+                        s.Dispose()
+                    Next
+                End Try
                 Using ms As New MemoryStream()
                     resultado.Save(ms, False)
                     Return ms.ToArray()
