@@ -126,8 +126,8 @@ Namespace Gizmox.WebGUI.Forms
         Private _colocados As Boolean
 
         ''' <summary>
-        ''' Where a designer placed a control docked Bottom above one docked Top (Menus: the menu row, then the
-        ''' submenus; ctrlRecuperacaoAtividade: the proponent, the dates, then the button row), Visual WebGUI shows
+        ''' Where a designer placed a control docked Bottom above one docked Top (ctrlRecuperacaoAtividade: the
+        ''' proponent, the dates, then the button row), Visual WebGUI shows
         ''' the docked controls as the designer placed them: the stand-in stacks them from the top in that order,
         ''' each across the whole width, keeps their own controls where the designer put them, and makes the
         ''' control high enough for the last one to begin inside it.
