@@ -547,19 +547,16 @@ Public Class MenuPropostas
 
     Private Sub ChangeToLockedState(rIndex As Integer)
         vm.LockAtividade(TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade))
-        FillGrid()
-        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        RefreshWithSelect(rIndex)
     End Sub
     Private Sub AlteraEstadoValidado(rIndex As Integer)
         vm.ValidaAtividade(TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade))
-        FillGrid()
-        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        RefreshWithSelect(rIndex)
     End Sub
     Private Sub AlteraEstadoAprovado(ByVal rIndex As Integer)
         Dim atividade As PAAServices.Atividades.Atividade = TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade)
         vm.AprovaAtividade(atividade, atividade.Plurianual)
-        FillGrid()
-        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        RefreshWithSelect(rIndex)
     End Sub
     ''' <summary>
     ''' Plurianual comes from the confirmation checkbox. The one-argument overload keeps the
@@ -568,14 +565,12 @@ Public Class MenuPropostas
     Private Sub AlteraEstadoAprovado(ByVal ckOp As Boolean, ByVal rIndex As Integer)
         Dim atividade As PAAServices.Atividades.Atividade = TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade)
         vm.AprovaAtividade(atividade, ckOp)
-        FillGrid()
-        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        RefreshWithSelect(rIndex)
     End Sub
     Private Sub AlteraEstadoDeAvaliadoParaAprovado(ByVal rIndex As Integer)
         Dim atividade As PAAServices.Atividades.Atividade = TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade)
         vm.AprovaAtividade(atividade, atividade.Plurianual)
-        FillGrid()
-        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        RefreshWithSelect(rIndex)
     End Sub
     Private Sub AlteraEstadoDevolvido(ByVal rIndex As Integer)
         Dim atividade As PAAServices.Atividades.Atividade = TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade)
@@ -587,8 +582,7 @@ Public Class MenuPropostas
     End Sub
     Private Sub AlteraEstadoPublicado(ByVal rIndex As Integer)
         vm.PublicaAtividade(TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade))
-        FillGrid()
-        If rIndex < DG.Rows.Count Then DG.CurrentCell = DG.Rows(rIndex).Cells(0)
+        RefreshWithSelect(rIndex)
     End Sub
     Private Sub ApagaAtividade(ByVal rIndex As Integer)
         vm.RemoveAtividade(TryCast(DG.Rows(rIndex).Tag, PAAServices.Atividades.Atividade))
