@@ -117,8 +117,9 @@ Public Class MenuEstatisticoParticipantesVM
                     'Para o numero de participantes ser todos
                     If qFil.Key = "08ae422e-3e97-461b-8730-7d2cbae6b05c" Then
                         ' The count is Alunos plus NaoAlunos and must match exactly, so 12 + 3
-                        ' matches "15". Non-numeric text fails the CType conversion.
-                        For Each dado In lDados.Where(Function(x) x.Value.Alunos.Count + x.Value.NaoAlunos.Count = CType(qFil.Value.First(), Integer))
+                        ' matches "15". Text that is no whole number matches none.
+                        Dim n As Integer
+                        For Each dado In lDados.Where(Function(x) Integer.TryParse(qFil.Value.First(), n) AndAlso x.Value.Alunos.Count + x.Value.NaoAlunos.Count = n)
                             dadosFiltrados(dado.Key) = dado.Value
                         Next
                     Else

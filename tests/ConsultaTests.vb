@@ -465,6 +465,13 @@ Public Class ConsultaTests
         Assert.Single(Valores(dg, Designacao), "Feira do livro")
         Find(Of ComboBox)(menu, AnalysisEstado).SelectedValue = ""
         Find(Of ComboBox)(menu, Proposta.CategoriaModalidade).SelectedValue = ""
+        ' The participants' count: "3" keeps the museum; text that is no number keeps none.
+        Dim participantes = Find(Of WatermarkTextBox)(menu, "08ae422e-3e97-461b-8730-7d2cbae6b05c")
+        participantes.Text = "3"
+        Assert.Equal({"Visita ao museu"}, Valores(dg, Designacao))
+        participantes.Text = "três"
+        Assert.Empty(Valores(dg, Designacao))
+        participantes.Text = ""
 
         ' Exported: the ticked activities, then the students' and the others' answers.
         dg.Rows(1).Cells("ckb").Value = False

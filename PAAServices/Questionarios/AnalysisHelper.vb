@@ -49,10 +49,10 @@ Namespace Questionarios
             Return l
         End Function
 
-        ''' <summary>The proposal columns and the number of participants who evaluated.</summary>
+        ''' <summary>The proposal columns and the number of participants who evaluated, filtered by the number typed.</summary>
         Public Shared Function GetAnalysisQuestionaryPropostaAval(anoLetivo As Integer) As List(Of Pergunta)
             Dim l = GetAnalysisQuestionary(anoLetivo)
-            l.Insert(1, Coluna(ColunaParticipantes, "N.º de participantes que avaliaram", TipoDeResposta.Inteiro))
+            l.Insert(1, Coluna(ColunaParticipantes, "N.º de participantes que avaliaram", TipoDeResposta.InserirTexto))
             Return l
         End Function
 
