@@ -144,6 +144,7 @@ Public Class MenuUtilizadores
         ' Removes the grid's current row, which is taken to be the row just clicked.
         UserNameCache.RemoveItem(cUtilizador.ProviderUserKey)
         InovarMembership.DeleteUser(cUtilizador.ProviderUserKey)
+        lUsers.Remove(cUtilizador.UserName)
         DG.Rows.Remove(DG.CurrentRow)
         DG.Update()
         Me.Cursor = Cursors.Default

@@ -225,6 +225,10 @@ Public Class ConfiguracoesTests
         ResponderSim(host)
         Assert.Null(Membership.GetUser("velho"))
         Assert.DoesNotContain(dg.Rows.Cast(Of SWF.DataGridViewRow)(), Function(r) CStr(r.Cells("dgtUtilizador").Value) = "velho")
+        ' Listed again, the deleted user stays gone.
+        Find(Of G.CheckBox)(menu, "ckbMostraTodos").Checked = False
+        Find(Of G.CheckBox)(menu, "ckbMostraTodos").Checked = True
+        Assert.DoesNotContain(dg.Rows.Cast(Of SWF.DataGridViewRow)(), Function(r) CStr(r.Cells("dgtUtilizador").Value) = "velho")
     End Sub
 
     <Fact>
