@@ -97,12 +97,19 @@ Public Class JAdicionarAlunos
 
         Dim at = TryCast(row.Tag, AlunoNaTurma)
 
+        Dim i = t.Alunos.IndexOf(at)
+
         t.Alunos.Remove(at)
 
         DGVCorpoEducativo.Rows.Remove(row)
 
-        ' Deletion is saved here immediately. Adds and edits are only passed on through the event.
-        TurmaService.Save(t)
+        ' Deletion is saved here immediately, on the class as it is stored, where the students
+        ' keep their places. Adds and edits are only passed on through the event.
+        Dim guardada = TurmaService.GetByIds({t.Id}).FirstOrDefault()
+        If guardada IsNot Nothing AndAlso i < guardada.Alunos.Count Then
+            guardada.Alunos.RemoveAt(i)
+            TurmaService.Save(guardada)
+        End If
 
     End Sub
 

@@ -320,6 +320,17 @@ Public Class ConfiguracoesTests
         Evento(dg, "OnCellClick", dg.Columns("dgtApagar").Index, Linha(dg, "dgtTurma", "B").Index)
         ResponderSim(host)
         Assert.Equal({"A"}, PAAServices.Turmas.TurmaService.Get(AnoLetivo).Select(Function(t) t.Nome).ToArray())
+
+        ' A student deleted is stored at once; a student added and a name edited wait for Guardar.
+        Evento(dg, "OnCellClick", dg.Columns("dgtEditar").Index, Linha(dg, "dgtTurma", "A").Index)
+        j = Aberto(Of JAdicionarAlunos)(host)
+        alunos = Find(Of G.DataGridView)(j, "DGVCorpoEducativo")
+        Clicar(j, "btnNovoAluno")
+        Editar(alunos, "DGCNome", Linha(alunos, "DGCProcesso", "101").Index, "Ana Maria")
+        Evento(alunos, "OnCellClick", alunos.Columns("DGCApagar").Index, Linha(alunos, "DGCProcesso", "102").Index)
+        ResponderSim(host)
+        turmaA = PAAServices.Turmas.TurmaService.Get(AnoLetivo).Single()
+        Assert.Equal({"101 Ana Aluna"}, turmaA.Alunos.Select(Function(a) a.Processo & " " & a.Nome).ToArray())
     End Sub
 
     <Fact>
