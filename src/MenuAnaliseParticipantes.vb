@@ -119,9 +119,11 @@ Public Class MenuEstatisticoParticipantesVM
                         ' The count is Alunos plus NaoAlunos and must match exactly, so 12 + 3
                         ' matches "15". Text that is no whole number matches none.
                         Dim n As Integer
-                        For Each dado In lDados.Where(Function(x) Integer.TryParse(qFil.Value.First(), n) AndAlso x.Value.Alunos.Count + x.Value.NaoAlunos.Count = n)
-                            dadosFiltrados(dado.Key) = dado.Value
-                        Next
+                        If Integer.TryParse(qFil.Value.First(), n) Then
+                            For Each dado In lDados.Where(Function(x) x.Value.Alunos.Count + x.Value.NaoAlunos.Count = n)
+                                dadosFiltrados(dado.Key) = dado.Value
+                            Next
+                        End If
                     Else
                         'para os textos podia ser um filtro semelhante ao da area do utilizador criador dos pedidos
                         'mas nao ha varias opcoes de past do mesmo para fazer o contains
